@@ -1,6 +1,8 @@
 Imports System.Data.OleDb
 
 Module L_Аналитика
+    Dim mySQL As String
+    Dim rdr As OleDbDataReader
     Public Sub L_Отчёт_Раздел_1()
         Using myConn = New OleDbConnection(String.Format(strConnBD, strBD))
             Try
@@ -25,7 +27,7 @@ Module L_Аналитика
                 Call L_СозданиеПапки_ПодПапки()
                 ' The dated folder name uses year_month_day without zero padding, so month 3 gives
                 ' "_3_".
-                strDateFileName = strCurPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                strDateFileName = strCurPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.Day(Now)
                 strExelFileSave = strDateFileName & "\13-ОИП_Таблица_1_" & codePeriod & "_" & codeYear & "_" & codeSub & "_" & codeLes & ".xlsx"
                 ' An older file with the same name is deleted first, because SaveAs onto an
                 ' existing path makes Excel ask about overwriting.
@@ -324,7 +326,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 Dim myXL As Object
                 Dim strSubName As String = ""
                 Dim strLesName1 As String = ""
-                Dim strDateFileName As String = strCurPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim strDateFileName As String = strCurPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.Day(Now)
                 Dim rdr As OleDbDataReader
                 Dim fileOpen As String = strCurPath & "\Шаблоны\" & "Сведения о договорах_субъект.xlsx"
 
@@ -507,5 +509,45 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 L_Выполнение_ПБ.Close()
             End Try
         End Using
+    End Sub
+    ''' <summary>
+    ''' Runs sql on the program's database and writes each record's fields into the sheet, one record a
+    ''' row, from (row, col) to the right.
+    ''' </summary>
+    Public Sub CFRXLOut(ws As Object, sql As String, row As Integer, col As Integer)
+        Using cnBD_ As New OleDbConnection(String.Format(strConnBD, strBD))
+            cnBD_.Open()
+            Dim rd As OleDbDataReader = New OleDbCommand(sql, cnBD_).ExecuteReader
+            While rd.Read
+                For i As Integer = 0 To rd.FieldCount - 1
+                    ws.cells(row, col + i).value = rd(i)
+                Next
+                row += 1
+            End While
+            rd.Close()
+        End Using
+    End Sub
+    Public Sub СтрокаЖирно(ws As Object, row As Integer, col1 As Integer, col2 As Integer)
+        For i As Integer = col1 To col2
+            ws.cells(row, i).Font.Bold = True
+        Next
+    End Sub
+    ''' <summary>
+    ''' Straight double quotes become guillemets, opening and closing in turn: "Лес" gives «Лес».
+    ''' </summary>
+    Public Function Кавычки(text As String) As String
+        Dim parts() As String = text.Split(""""c)
+        Кавычки = parts(0)
+        For i As Integer = 1 To parts.Length - 1
+            Кавычки &= IIf(i Mod 2 = 1, "«", "»") & parts(i)
+        Next
+    End Function
+    Public Sub L_СозданиеПапки_ПодПапки()
+        IO.Directory.CreateDirectory(IO.Directory.GetCurrentDirectory & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.Day(Now))
+    End Sub
+    Public Sub KillKillEXCEL()
+        For Each p As Process In Process.GetProcessesByName("EXCEL")
+            p.Kill()
+        Next
     End Sub
 End Module

@@ -209,14 +209,14 @@ Partial Public Class frmВводЛлот
             End If
             Dim bD As Boolean = CType(dtGrid.Rows(i).Cells("ДоступЦена").Value, Boolean)
             ' цены ставок
-            For Each str In {"Цена_нач_ставка_", "Цена_начальная_"}
+            For Each str As String In {"Цена_нач_ставка_", "Цена_начальная_"}
                 For Each str1 As String In {"ед", "лот"}
                     dtGrid.Rows(i).Cells(str + str1).ReadOnly = IIf(Not bD, True, IIf(strEd = str1, False, True))
                     dtGrid.Rows(i).Cells(str + str1).Style.BackColor = IIf(Not bD, Color.Silver, IIf(strEd = str1, SystemColors.Window, Color.Silver))
                 Next
             Next
             ' цена аукциона с условием
-            For Each str In {"Цена_аукциона_"}
+            For Each str As String In {"Цена_аукциона_"}
                 For Each str1 As String In {"ед", "лот"}
                     dtGrid.Rows(i).Cells(str + str1).ReadOnly = IIf(Not bD, True, IIf(strEd = str1, Not sAf, True))
                     dtGrid.Rows(i).Cells(str + str1).Style.BackColor = IIf(Not bD, Color.Silver, IIf(strEd = str1, IIf(sAf, SystemColors.Window, Color.Silver), Color.Silver))

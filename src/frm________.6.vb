@@ -369,6 +369,16 @@ Partial Public Class frmВводЛлот
 
   End Sub
 
+  ''' <summary>
+  ''' The key of the total row that a use type's figures roll up into: its СуммаОбъем reference,
+  ''' which names that total row and is empty for a total row itself. x is a row of
+  ''' ВидыИспользования or a КодВидИсп; level 1 is the category total, the only level there is.
+  ''' </summary>
+  Private Function Scode(ByVal x As Object, ByVal level As Integer) As String
+    If TypeOf x Is String Then x = ds.Tables("ВидыИспользования").Select(String.Format("КодВидИсп='{0}'", x))(0)
+    Return CType(x, DataRow)("СуммаОбъем").ToString
+  End Function
+
 #End Region ' ""
 
   Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValidated

@@ -423,7 +423,7 @@ Module m_Functions
     ''' Parses with the current culture and gives no zero padding: 5 March 2021 gives "#3/5/2021#".
     ''' </summary>
     Public Function convertDate(ByVal curDate As String) As String
-        Return String.Format("#{0}/{1}/{2}#", Month(curDate), Day(curDate), Year(curDate))
+        Return String.Format("#{0}/{1}/{2}#", Month(curDate), Microsoft.VisualBasic.Day(curDate), Year(curDate))
     End Function
     Public Function m_ОчиститьВсеДанные() As String
         ' Процедура убирающая из Регионального АРМ основные сведения по аукциону и переводящая форму в начальное состояние. При этом очищается таблица аукционы, лоты и виды использования
