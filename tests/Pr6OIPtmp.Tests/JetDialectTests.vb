@@ -46,4 +46,55 @@ Public Class JetDialectTests
             Параметры.strBD = Параметры.strBD.Replace(".missing", "")
         End Try
     End Sub
+
+    ' Jobs 5–8 (the cleanup and recount behind the auctions)
+
+    Private Shared Sub Lot(les As String, lot As Integer, Optional useType As String = Nothing)
+        Exec("INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, Площадь_га) VALUES ('2026','29',?,#3/5/2026#,'12',?,?,10)", les, les, lot)
+        If useType IsNot Nothing Then Exec("INSERT INTO ВидыИспользования (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, КодВидИсп, УстЕжОбъём) VALUES ('2026','29',?,#3/5/2026#,'12',?,?,?,4)", les, les, lot, useType)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAliasStarWithAJoin_DeletesTheRowsOfThatTableTheJoinSelects()
+        Lot("01", 1, "41000000")
+        Lot("01", 2)
+        Exec("DELETE Lt.* FROM Лоты As Lt LEFT JOIN ВидыИспользования As Vw ON (Lt.Лот_Номер = Vw.Лот_Номер) WHERE Vw.Год Is Null;")
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Лоты"))
+        Assert.Equal(1S, Scalar("SELECT Лот_Номер FROM Лоты"))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateWithAJoin_SetsFromTheJoinedTableOrSubquery_OnTheRowsItMatches()
+        Lot("01", 1, "41000000")
+        Lot("02", 2, "41000000")
+        Exec("UPDATE Лоты INNER JOIN ВидыИспользования ON Лоты.Лот_Номер = ВидыИспользования.Лот_Номер SET Лоты.Площадь_га = ВидыИспользования.УстЕжОбъём WHERE Лоты.КодЛесничества='01'")
+        Exec("UPDATE ВидыИспользования AS V INNER JOIN (SELECT Лот_Номер, Площадь_га*3 AS П FROM Лоты) AS Upd ON V.Лот_Номер = Upd.Лот_Номер SET V.Площадь_га = Upd.П")
+        Assert.Equal("4 10", String.Join(" ", Rows("SELECT Площадь_га FROM Лоты ORDER BY Лот_Номер").AsEnumerable.Select(Function(r) r(0))))
+        Assert.Equal("12 30", String.Join(" ", Rows("SELECT Площадь_га FROM ВидыИспользования ORDER BY Лот_Номер").AsEnumerable.Select(Function(r) r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub SelectInto_CopiesTheTable_DropTableRemovesIt()
+        Lot("01", 1)
+        Exec("SELECT * INTO ЛотыВременная FROM Лоты")
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM ЛотыВременная"))
+        Exec("DROP TABLE ЛотыВременная ")
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM sqlite_master WHERE name='ЛотыВременная'"))
+    End Sub
+
+    <Fact>
+    Public Sub Transform_GivesOneColumnPerLotNumber_FilledWhereTheAuctionHasIt()
+        Lot("01", 1) : Lot("01", 3) : Lot("02", 2)
+        Dim dt As DataTable = Rows("TRANSFORM First(Лот_Номер) AS FstЛотНомер SELECT КодЛесничестваАук FROM Лоты GROUP BY КодЛесничестваАук PIVOT Лот_Номер")
+        Assert.Equal({"КодЛесничестваАук", "1", "2", "3"}, dt.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
+        Assert.Equal("01|1||3", String.Join("|", dt.Rows(0).ItemArray))
+        Assert.Equal("02||2|", String.Join("|", dt.Rows(1).ItemArray))
+    End Sub
+
+    <Fact>
+    Public Sub LikeDivisionAndRound_AsJetGivesThem_WithDecimalResults()
+        Assert.Equal(3, Scalar("SELECT COUNT(*) FROM Сп_ВидИспользования WHERE КодВидИсп Like '%000000' AND КодВидИсп Like '0%'"))
+        Assert.Equal(2.5D, Scalar("SELECT 10 / 4"))
+        Assert.Equal(0.33D, Scalar("SELECT ROUND(1/3+0.000001,2)"))
+    End Sub
 End Class

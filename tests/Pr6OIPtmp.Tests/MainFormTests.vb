@@ -4,21 +4,6 @@ Public Class MainFormTests
         Fresh()
     End Sub
 
-    ''' <summary>Confirms subject 29, forestry 01 and, when asked, period 1 and year 2026.</summary>
-    Private Shared Function Settled(Optional periodAndYear As Boolean = True) As frmГлавная
-        Dim main As frmГлавная = Start()
-        main.cmbox_Субъект.SelectedValue = "29"
-        main.cmbox_Лесничество.SelectedValue = "01"
-        main.btn_SaveSettings.PerformClick()
-        If periodAndYear Then
-            main.cmbox_ПериодR.SelectedValue = "1"
-            main.btn_SavePeriodR.PerformClick()
-            main.cmbox_ГодR.SelectedValue = "2026"
-            main.btn_SaveYear.PerformClick()
-        End If
-        Return main
-    End Function
-
     <Fact>
     Public Sub Start_OpensTheMainWindowWithCaptionsAndTheDictionaries()
         Run(Sub()
@@ -37,7 +22,7 @@ Public Class MainFormTests
     <Fact>
     Public Sub SubjectAndForestry_ConfirmStoresThemAndLocksTheBoxes()
         Run(Sub()
-                Dim main As frmГлавная = Settled(False)
+                Dim main As frmГлавная = Settled(periodAndYear:=False)
                 Dim row As DataRow = Rows("SELECT * FROM с_Вход").Rows(0)
                 Assert.Equal({"29", "01"}, {row("КодСубъектаРФ"), row("КодЛесничества")})
                 Assert.False(main.cmbox_Субъект.Enabled)

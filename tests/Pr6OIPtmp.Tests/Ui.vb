@@ -3,11 +3,14 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs the program's forms on one UI thread, as the program runs them, over a fresh copy of the
-''' shipped database, and answers the message boxes they show.
+''' shipped database, and answers the message boxes and dialogs they show.
 ''' </summary>
 Public Module Ui
     Private host As Control
     Private ReadOnly answers As New Queue(Of DialogResult)
+    Private ReadOnly handlers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private failure As Exception
     ''' <summary>The texts of the message boxes shown since the last Fresh, in order.</summary>
     Public ReadOnly Shown As New List(Of String)
 
@@ -31,12 +34,33 @@ Public Module Ui
 
     Private Sub Answer(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.Tag Is Nothing Then
-                f.Tag = "answered"
+            If Not f.Visible OrElse handled.Contains(f) Then Continue For
+            If f.GetType.Name = "MessageBoxForm" Then
+                handled.Add(f)
                 Shown.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 f.DialogResult = If(answers.Count > 0, answers.Dequeue, DialogResult.OK)
+                Continue For
             End If
+            Dim i As Integer = handlers.FindIndex(Function(h) h.Key Is f.GetType)
+            If i < 0 Then Continue For
+            Dim act As Action(Of Form) = handlers(i).Value
+            handlers.RemoveAt(i)
+            handled.Add(f)
+            ' Run outside this tick, so that the timer goes on answering the message boxes act brings up.
+            host.BeginInvoke(Sub()
+                                 Try
+                                     act(f)
+                                 Catch ex As Exception
+                                     failure = ex
+                                     f.Close()
+                                 End Try
+                             End Sub)
         Next
+    End Sub
+
+    ''' <summary>Does act on the next form of type T that the program shows (a modal dialog, say).</summary>
+    Public Sub [When](Of T As Form)(act As Action(Of T))
+        handlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
     End Sub
 
     ''' <summary>Runs work on the UI thread; the message boxes it shows get the answers in turn, then OK.</summary>
@@ -47,7 +71,13 @@ Public Module Ui
                         For Each a As DialogResult In answer
                             answers.Enqueue(a)
                         Next
-                        work()
+                        failure = Nothing
+                        Try
+                            work()
+                        Finally
+                            handlers.Clear()
+                        End Try
+                        If failure IsNot Nothing Then Throw failure
                     End Sub)
     End Sub
 
@@ -58,6 +88,7 @@ Public Module Ui
                     f.Dispose()
                 Next
                 Pr_6OIP_tmp.My.MyProject.Forms.frmГлавная = Nothing
+                handled.Clear()
             End Sub)
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pristine.mdb"), Параметры.strBD.Replace("\", "/"), True)
         Параметры.codeSub = "" : Параметры.codeLes = "" : Параметры.codeYear = "" : Параметры.codePeriod = ""
@@ -74,4 +105,30 @@ Public Module Ui
         main.Show()
         Return main
     End Function
+
+    ''' <summary>Starts the program with subject 29, forestry les, period 1 and year 2026 confirmed.</summary>
+    Public Function Settled(Optional les As String = "01", Optional periodAndYear As Boolean = True) As frmГлавная
+        Dim main As frmГлавная = Start()
+        main.cmbox_Субъект.SelectedValue = "29"
+        main.cmbox_Лесничество.SelectedValue = les
+        main.btn_SaveSettings.PerformClick()
+        If periodAndYear Then
+            main.cmbox_ПериодR.SelectedValue = "1"
+            main.btn_SavePeriodR.PerformClick()
+            main.cmbox_ГодR.SelectedValue = "2026"
+            main.btn_SaveYear.PerformClick()
+        End If
+        Return main
+    End Function
+End Module
+
+''' <summary>A user's clicks on grid cells, raised as the grid raises them.</summary>
+Public Module Grid
+    Public Sub ClickCell(grid As DataGridView, column As String, row As Integer, Optional double_ As Boolean = False)
+        grid.CurrentCell = grid.Rows(row).Cells(If(grid.Columns(column).Visible, column, grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Name))
+        grid.Rows(row).Selected = True
+        Dim raise As String = If(double_, "OnCellDoubleClick", "OnCellContentClick")
+        GetType(DataGridView).GetMethod(raise, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
+    End Sub
 End Module
