@@ -105,7 +105,7 @@ Partial Public Class frmВводЛлот
 
             '*Пересчита*, по одинаковым и неодинаковым лотам, соответственно
             Dim v As String = ""
-            ' A non-empty СуммаОбъем means the row's volume is summed into the first "000000" row
+            ' A non-empty СуммаОбъем names the total row into which the row's volume is summed
             ' with the others whose Scode(...,1) matches.
             v = dtGrid.Rows(e.RowIndex).Cells("СуммаОбъем").Value.ToString
 
@@ -118,10 +118,10 @@ Partial Public Class frmВводЛлот
               m = (From row In ds.Tables("ВидыИспользования") Where Scode(row, 1) = Scode(dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString, 1) _
                    Select row.Field(Of Decimal?)("УстЕжОбъём")).ToList.Sum.Value
 
-              ' A null code is read as "1" so it never matches. First throws if no row code
-              ' contains "000000".
+              ' A null code is read as "1" so it never matches. First throws if no row has the
+              ' code of the total row.
               Dim strCodeSum = (From r As DataGridViewRow In dtGrid.Rows _
-                    Where If(r.Cells("КодВидИсп").Value = Nothing, "1", CStr(r.Cells("КодВидИсп").Value)).Contains("000000") _
+                    Where If(r.Cells("КодВидИсп").Value = Nothing, "1", CStr(r.Cells("КодВидИсп").Value)) = v _
                     Select r.Index).First
 
               ' This write raises CellValueChanged again, this time for the total row.
@@ -257,7 +257,7 @@ Partial Public Class frmВводЛлот
                    Select row.Field(Of Decimal?)(colName)).ToList.Sum.Value
 
               Dim strCodeSum = (From r As DataGridViewRow In dtGrid.Rows _
-                    Where If(r.Cells("КодВидИсп").Value = Nothing, "1", CStr(r.Cells("КодВидИсп").Value)).Contains("000000") _
+                    Where If(r.Cells("КодВидИсп").Value = Nothing, "1", CStr(r.Cells("КодВидИсп").Value)) = v _
                     Select r.Index).First
 
               ' A zero total is stored as DBNull so the cell shows blank.

@@ -81,15 +81,17 @@ Public Module Ui
                     End Sub)
     End Sub
 
+    Private Sub CloseAll()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        Pr_6OIP_tmp.My.MyProject.Forms.frmГлавная = Nothing
+        handled.Clear()
+    End Sub
+
     ''' <summary>A fresh copy of the shipped database, no settings, no forms open.</summary>
     Public Sub Fresh()
-        Run(Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                    f.Dispose()
-                Next
-                Pr_6OIP_tmp.My.MyProject.Forms.frmГлавная = Nothing
-                handled.Clear()
-            End Sub)
+        Run(AddressOf CloseAll)
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pristine.mdb"), Параметры.strBD.Replace("\", "/"), True)
         Параметры.codeSub = "" : Параметры.codeLes = "" : Параметры.codeYear = "" : Параметры.codePeriod = ""
         Параметры.ds = New DataSet
