@@ -546,7 +546,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
         IO.Directory.CreateDirectory(IO.Directory.GetCurrentDirectory & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.Day(Now))
     End Sub
     Public Sub KillKillEXCEL()
-        For Each p As Process In Process.GetProcessesByName("EXCEL")
+        For Each p As Diagnostics.Process In Diagnostics.Process.GetProcessesByName("EXCEL")
             p.Kill()
         Next
     End Sub

@@ -97,4 +97,40 @@ Public Class JetDialectTests
         Assert.Equal(2.5D, Scalar("SELECT 10 / 4"))
         Assert.Equal(0.33D, Scalar("SELECT ROUND(1/3+0.000001,2)"))
     End Sub
+
+    ' Jobs 9–11
+
+    <Fact>
+    Public Sub NumbersQuotedInTheCurrentCulture_AndTrueFalse_AreStoredAsJetStoresThem()
+        Exec("INSERT INTO Лоты (Лот_Номер, Площадь_га, Цена_нач_ставка_ед, Повторно) VALUES (1, '12,5', '7', True)")
+        Dim lot As DataRow = Rows("SELECT Площадь_га, Цена_нач_ставка_ед, Повторно FROM Лоты").Rows(0)
+        Assert.Equal(12.5D, lot(0))
+        Assert.Equal(7D, lot(1))
+        Assert.Equal(True, lot(2))
+    End Sub
+
+    ' Job 12 and job 20
+
+    <Fact>
+    Public Sub Concatenation_PlusWithTextAndAmpersand_StrTrimAndDoubleQuotedLiterals()
+        Assert.Equal("лот 1.5 (""x"")-2", Scalar("SELECT 'лот'+Str(1.5)+' ('+""""""x""""""+')' & Trim(Str(-2))"))
+        Assert.Equal(5D, Scalar("SELECT 2+3"))
+    End Sub
+
+    <Fact>
+    Public Sub FormatAndRound_CompareWithNumbersAsNumbers_IIfAndTextThatEqualsANumber()
+        Assert.Equal(4, Scalar("SELECT COUNT(*) FROM Коэффициенты WHERE ((2.5 < Format(КоэфНеЗаготовкаMax*2,'#,##0.00') Or 1>2)=True) AND Not (Format(1,'#;0\.00')) Is Null"))
+        Assert.Equal(" 3.14", Scalar("SELECT Str(Format(3.14159,'#,##0.00'))"))
+        Assert.Equal("", Scalar("SELECT IIf(0 & """"=0,"""",""да"")"))
+        Assert.Equal("да", Scalar("SELECT IIf(1 & """"=0,"""",""да"")"))
+    End Sub
+
+    <Fact>
+    Public Sub BracketedDottedNamesDerivedColumnsHavingAndQualifiedSet()
+        Exec("INSERT INTO Лоты (Лот_Номер, Площадь_га, КолЗаявителей, КодОсобенностей) VALUES (1, 4, 1, '02'), (3, 0, 2, '03')")
+        Assert.Equal(3S, Scalar("SELECT [MxLot] FROM (SELECT Max(Лот_Номер) AS MxLot, Count(Лот_Номер) AS cnLot FROM Лоты HAVING Count(Лот_Номер)=2) AS M WHERE ((([MxLot]>[cnLot])=True))"))
+        Assert.Equal(2D, Scalar("SELECT Sum(IIf([Vw.Площадь_га]=0,0,8/Vw.Площадь_га)) FROM Лоты AS Vw"))
+        Exec("UPDATE Лоты SET Лоты.КодОсобенностей = '04' WHERE (((Лоты.КолЗаявителей)=1) AND ((Лоты.КодОсобенностей)='02' Or (Лоты.КодОсобенностей)='03'));")
+        Assert.Equal("04 03", String.Join(" ", Rows("SELECT КодОсобенностей FROM Лоты ORDER BY Лот_Номер").AsEnumerable.Select(Function(r) r(0))))
+    End Sub
 End Class

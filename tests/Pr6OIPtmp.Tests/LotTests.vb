@@ -161,4 +161,24 @@ Public Class LotTests
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Лоты WHERE Лот_Номер=3"))
         Assert.Equal("1-2", Scalar("SELECT ПереченьЛотов FROM Аукционы"))
     End Sub
+
+    <Fact>
+    Public Sub CategoryAndEmptyRowFilters_NarrowTheUseTypes_DoubleClickOpensTheLot()
+        Run(Sub()
+                Dim lots As frmЛоты = OpenLots()
+                Dim f As frmВводЛлот = NewLot(lots)
+                f.cmbox_ВидПользования.ComboBox.SelectedValue = "06"
+                Assert.Equal({"06000000", "06010000", "06020000"}, f.dtGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("КодВидИсп").Value))
+                f.cmbox_ВидПользования.ComboBox.SelectedValue = "00"
+                FillLot(f, "1")
+                f.checkbox_Empty.Checked = True
+                Assert.Equal({"41000000"}, f.dtGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("КодВидИсп").Value))
+                f.btnSave.PerformClick()
+                [When](Of frmВводЛлот)(Sub(e)
+                                           Assert.Equal("1", e.txtbox_NumLot.Text)
+                                           e.Close()
+                                       End Sub)
+                ClickCell(lots.dtGrid, "Лот_Номер", 0, double_:=True)
+            End Sub)
+    End Sub
 End Class

@@ -96,7 +96,14 @@ Public Module Ui
         Параметры.codeSub = "" : Параметры.codeLes = "" : Параметры.codeYear = "" : Параметры.codePeriod = ""
         Параметры.ds = New DataSet
         Shown.Clear()
+        IO.File.Delete(Environment.GetEnvironmentVariable("OPENER_LOG"))
     End Sub
+
+    ''' <summary>What the program handed to the opener (stubs/Shell) since the last Fresh.</summary>
+    Public Function Opened() As String()
+        Dim log As String = Environment.GetEnvironmentVariable("OPENER_LOG")
+        Return If(IO.File.Exists(log), IO.File.ReadAllLines(log), {})
+    End Function
 
     ''' <summary>Starts the program as its application framework does and shows the main form.</summary>
     Public Function Start() As frmГлавная
