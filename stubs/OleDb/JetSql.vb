@@ -31,7 +31,7 @@ Namespace Global.System.Data.OleDb
             If first = "TRANSFORM" Then Return Pivot(t, conn)
             If first = "DELETE" Then Delete(t)
             If first = "UPDATE" Then Update(t)
-            If first = "SELECT" Then SelectInto(t) : OrderBeforeUnion(t)
+            If first = "SELECT" Then SelectInto(t) : OrderBeforeUnion(t) : GroupByConstants(t)
             Return String.Concat(t)
         End Function
 
@@ -145,6 +145,24 @@ Namespace Global.System.Data.OleDb
             If union < 0 OrElse order < 0 OrElse order > union Then Exit Sub
             Dim clause As String = Part(t, order, union)
             Reset(t, Part(t, 0, order) & " " & Part(t, union, t.Count).TrimEnd(";"c) & " " & clause)
+        End Sub
+
+        ''' <summary>Jet groups by a number as by a constant, SQLite by that column: such terms are dropped.</summary>
+        Private Sub GroupByConstants(t As List(Of String))
+            Dim inGroup As Boolean = False, depth As Integer = 0, groupDepth As Integer = 0
+            For i As Integer = 0 To t.Count - 1
+                If t(i) = "(" Then depth += 1
+                If t(i) = ")" Then depth -= 1
+                If Word(t, i) = "BY" AndAlso Word(t, Skip(t, i - 1, -1)) = "GROUP" Then inGroup = True : groupDepth = depth : Continue For
+                If depth < groupDepth OrElse {"HAVING", "ORDER", "UNION", ";"}.Contains(Word(t, i)) Then inGroup = False
+                If Not inGroup OrElse depth <> groupDepth OrElse Not IsNumeric(t(i)) Then Continue For
+                Dim before As Integer = Skip(t, i - 1, -1), after As Integer = Skip(t, i + 1)
+                If after < t.Count AndAlso t(after) = "," Then
+                    t(i) = "" : t(after) = ""
+                ElseIf t(before) = "," Then
+                    t(i) = "" : t(before) = ""
+                End If
+            Next
         End Sub
 
         ''' <summary>

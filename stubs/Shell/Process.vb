@@ -5,6 +5,8 @@
 ''' <summary>Hands a file or folder to the opener, as Windows hands it to the shell.</summary>
 Public Class Process
     Public Shared Function Start(fileName As String) As Diagnostics.Process
-        Return Diagnostics.Process.Start(New ProcessStartInfo("xdg-open", """" & fileName.Replace("\", "/") & """") With {.UseShellExecute = False})
+        Dim opener As Diagnostics.Process = Diagnostics.Process.Start(New ProcessStartInfo("xdg-open", """" & fileName.Replace("\", "/") & """") With {.UseShellExecute = False})
+        opener.WaitForExit()
+        Return opener
     End Function
 End Class

@@ -4,16 +4,6 @@ Public Class ControlTests
         Fresh()
     End Sub
 
-    Private Shared Sub Lot(les As String, auk As String, day As String, lot As Integer, area As Decimal, applicants As Integer, feature As String)
-        Exec("INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, Площадь_га, КолЗаявителей, КодОсобенностей, ЕдЦены, Повторно) " &
-             "VALUES ('2026','29',?," & day & ",?,?,?,?,?,?,'За единицу измерения',False)", les, auk, les, lot, area, applicants, feature)
-    End Sub
-
-    Private Shared Sub Use(les As String, auk As String, day As String, lot As Integer, code As String, area As Decimal, volume As Decimal, price As Decimal)
-        Exec("INSERT INTO ВидыИспользования (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, КодВидИсп, Площадь_га, УстЕжОбъём, " &
-             "Цена_нач_ставка_ед, Цена_начальная_ед, Цена_аукциона_ед) VALUES ('2026','29',?," & day & ",?,?,?,?,?,?,?,?,?)", les, auk, les, lot, code, area, volume, price, price, price)
-    End Sub
-
     ''' <summary>A clean auction 12 of forestry 01 with one lot; broken adds lots that break checks 001–008.</summary>
     Private Shared Sub Data(broken As Boolean)
         Exec("INSERT INTO Аукционы VALUES ('2026','29','01',#3/5/2026#,'12','')")

@@ -47,4 +47,16 @@ Public Module Db
             conn.Close()
         End Try
     End Function
+
+    ''' <summary>A lot of subject 29, year 2026, priced per unit, entered by SQL; day is a Jet date literal.</summary>
+    Public Sub Lot(les As String, auk As String, day As String, lot As Integer, area As Decimal, applicants As Integer, feature As String, Optional repeated As Boolean = False)
+        Exec("INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, Площадь_га, КолЗаявителей, КодОсобенностей, ЕдЦены, Договор_Организация, Повторно) " &
+             "VALUES ('2026','29',?," & day & ",?,?,?,?,?,?,'За единицу измерения','ООО ""Лес""',?)", les, auk, les, lot, area, applicants, feature, repeated)
+    End Sub
+
+    ''' <summary>A use type of that lot, with the same per-unit price in all three price columns.</summary>
+    Public Sub Use(les As String, auk As String, day As String, lot As Integer, code As String, area As Decimal, volume As Decimal, price As Decimal)
+        Exec("INSERT INTO ВидыИспользования (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, КодВидИсп, Площадь_га, УстЕжОбъём, " &
+             "Цена_нач_ставка_ед, Цена_начальная_ед, Цена_аукциона_ед) VALUES ('2026','29',?," & day & ",?,?,?,?,?,?,?,?,?)", les, auk, les, lot, code, area, volume, price, price, price)
+    End Sub
 End Module
