@@ -417,6 +417,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                     MsgBox("Нет данных!!!")
                     Exit Sub
                 End If
+                Call L_СозданиеПапки_ПодПапки()
 
                 myXL = CreateObject("Excel.Application")
                 For i As Integer = 0 To fileArray.Count - 1

@@ -48,4 +48,52 @@ Public Class ReportTests
         Assert.True(sh.Workbook.GetFontAt(sh.GetRow(14).GetCell(4).CellStyle.FontIndex).IsBold)
         Assert.False(sh.Workbook.GetFontAt(sh.GetRow(15).GetCell(8).CellStyle.FontIndex).IsBold)
     End Sub
+
+    <Fact>
+    Public Sub OutputDocument_AtSubjectLevel_ListsEveryForestry_AndAMissingTemplateIsReported()
+        Data()
+        Exec("INSERT INTO Аукционы VALUES ('2026','29','02',#6/1/2026#,'3','')")
+        Lot("02", "3", "#6/1/2026#", 1, 5, 3, "03") : Use("02", "3", "#6/1/2026#", 1, "41000000", 5, 5, 300)
+        Run(Sub() Settled("00").btn_ВыходныеДокументы.PerformClick())
+        Dim sh As ISheet = Sheet(IO.Path.Combine(Folder, "13-ОИП_Таблица_1_1_2026_29_00.xlsx"), "13-ОИП_таблица 1")
+        Assert.Equal("Архангельская область", sh.GetRow(9).GetCell(0).StringCellValue)
+        Assert.Equal("3|01.06.2026||3|1", Values(sh, 21, 1, 5))
+        Assert.Equal("Рекреационная деятельность|5|5|га|300|300|300", Values(sh, 22, 8, 14))
+        Dim template As String = "Шаблоны/13-ОИП_таблица_1_шаблон.xlsx"
+        IO.File.Move(template, template & ".bak")
+        Try
+            Shown.Clear()
+            Run(Sub() CType(Application.OpenForms("frmГлавная"), frmГлавная).btn_ВыходныеДокументы.PerformClick())
+        Finally
+            IO.File.Move(template & ".bak", template)
+        End Try
+        Assert.Contains("В текущей директории не найден файл шаблона 13-ОИП_таблица_1_шаблон.xlsx", Shown)
+    End Sub
+
+    <Fact>
+    Public Sub Summary6OIP_PutsTheContractsIntoTheRowsOfTheirCodes_AndTheTotals()
+        Exec("INSERT INTO Договоры VALUES ('29','01','Д-1',#2/1/2026#,'1',100,'a'), ('29','01','Д-2',#2/2/2026#,'1',60,'b'), ('29','01','Д-3',#2/3/2026#,'2',7,'c')")
+        Exec("INSERT INTO ОбъемыЗаготовкиДревесины VALUES ('29','01','Д-1',#2/1/2026#,'01000',80,500,450)")
+        Exec("INSERT INTO ОбъемыЗаготовкиНеДревесины VALUES ('29','01','Д-2',#2/2/2026#,'04000',50,40,1000,900,3)")
+        Run(Sub()
+                Settled()
+                L_Аналитика.L_6_ОИП_Свод()
+            End Sub)
+        Assert.Equal("Отчёт по договору сохранён в папку " & Folder.Replace(AppDomain.CurrentDomain.BaseDirectory, IO.Directory.GetCurrentDirectory & "\").Replace("Выходные_документы/", "Выходные_документы\"), Shown.Last)
+        Dim file As String = IO.Path.Combine(Folder, "Форма 6-ОИП_Свод__29_01.xlsx")
+        Dim lease As ISheet = Sheet(file, "Аренда")
+        Assert.Equal("Заготовка древесины||10|1|100|80|500|450|х", Values(lease, 13, 1, 9))
+        Assert.Equal("40|1|50|40|1000|900|3", Values(lease, 16, 3, 9))
+        Assert.Equal("Всего|||2|160||||3", Values(lease, 55, 1, 9))
+        Assert.Equal("Всего|||1|7||||", Values(Sheet(file, "ПБП"), 47, 1, 9))
+    End Sub
+
+    <Fact>
+    Public Sub Summary6OIP_WithoutContracts_SaysThereIsNoData()
+        Run(Sub()
+                Settled()
+                L_Аналитика.L_6_ОИП_Свод()
+            End Sub)
+        Assert.Equal({"Нет данных!!!"}, Shown)
+    End Sub
 End Class
