@@ -21,15 +21,18 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
-        ''' Data Source='…' names the file; the password is ignored.
+        ''' Data Source='…' names the file; the password is ignored. An Excel source (Extended
+        ''' Properties "Excel 8.0") is the workbook's sheets in memory (ExcelSource.vb).
         ''' </summary>
         Public Sub Open()
             Dim m = Text.RegularExpressions.Regex.Match(connString, "Data Source\s*=\s*('([^']*)'|([^;]*))", Text.RegularExpressions.RegexOptions.IgnoreCase)
             Dim file As String = (m.Groups(2).Value & m.Groups(3).Value).Replace("\", "/")
             If Not IO.File.Exists(file) Then Throw New IO.FileNotFoundException("Не удается найти файл '" & file & "'.")
             JetFunctions.Register()
-            Sqlite = New SqliteConnection("Data Source=" & file & ";FailIfMissing=True")
+            Dim excel As Boolean = connString.Contains("Excel")
+            Sqlite = New SqliteConnection(If(excel, "Data Source=:memory:", "Data Source=" & file & ";FailIfMissing=True"))
             Sqlite.Open()
+            If excel Then ExcelSource.Load(file, Sqlite)
         End Sub
 
         Public Sub Close()

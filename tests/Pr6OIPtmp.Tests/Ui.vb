@@ -60,7 +60,11 @@ Public Module Ui
 
     ''' <summary>Does act on the next form of type T that the program shows (a modal dialog, say).</summary>
     Public Sub [When](Of T As Form)(act As Action(Of T))
-        handlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
+        [When](GetType(T), Sub(f) act(CType(f, T)))
+    End Sub
+
+    Public Sub [When](formType As Type, act As Action(Of Form))
+        handlers.Add(New KeyValuePair(Of Type, Action(Of Form))(formType, act))
     End Sub
 
     ''' <summary>Runs work on the UI thread; the message boxes it shows get the answers in turn, then OK.</summary>
