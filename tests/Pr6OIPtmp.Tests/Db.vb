@@ -11,30 +11,26 @@ Public Module Db
         Return conn
     End Function
 
-    Public Function Scalar(sql As String, ParamArray values() As Object) As Object
+    ''' <summary>Runs work on a command of sql with the values bound to its "?" marks, then closes.</summary>
+    Private Function WithCommand(sql As String, values() As Object, work As Func(Of Object, Object)) As Object
         Dim conn As Object = Connect()
         Try
             Dim cmd As Object = Activator.CreateInstance(Program.GetType("System.Data.OleDb.OleDbCommand"), sql, conn)
             For Each v As Object In values
                 cmd.Parameters.AddWithValue("", v)
             Next
-            Return cmd.ExecuteScalar()
+            Return work(cmd)
         Finally
             conn.Close()
         End Try
     End Function
 
+    Public Function Scalar(sql As String, ParamArray values() As Object) As Object
+        Return WithCommand(sql, values, Function(cmd) cmd.ExecuteScalar())
+    End Function
+
     Public Sub Exec(sql As String, ParamArray values() As Object)
-        Dim conn As Object = Connect()
-        Try
-            Dim cmd As Object = Activator.CreateInstance(Program.GetType("System.Data.OleDb.OleDbCommand"), sql, conn)
-            For Each v As Object In values
-                cmd.Parameters.AddWithValue("", v)
-            Next
-            cmd.ExecuteNonQuery()
-        Finally
-            conn.Close()
-        End Try
+        WithCommand(sql, values, Function(cmd) cmd.ExecuteNonQuery())
     End Sub
 
     Public Function Rows(sql As String) As DataTable
