@@ -1,7 +1,6 @@
 ' STAND-IN: not Microsoft Excel. Excel is a host program this machine lacks, and there is no COM, so
 ' CreateObject("Excel.Application") makes this class (its ProgId). It opens, fills and saves real .xlsx
 ' workbooks through NPOI, with only the members the program's reports call, late bound as Excel's are.
-Imports System.IO
 Imports System.Runtime.InteropServices
 Imports NPOI.SS.UserModel
 Imports NPOI.XSSF.UserModel
@@ -37,7 +36,7 @@ Namespace Excel
         Friend ReadOnly BoldStyles As New Dictionary(Of Short, ICellStyle)
 
         Friend Sub New(file As String)
-            Using fs As FileStream = IO.File.OpenRead(file.Replace("\", "/"))
+            Using fs As IO.FileStream = IO.File.OpenRead(file.Replace("\", "/"))
                 Book = New XSSFWorkbook(fs)
             End Using
         End Sub
@@ -50,7 +49,7 @@ Namespace Excel
         End Function
 
         Public Sub SaveAs(Filename As String)
-            Using fs As FileStream = IO.File.Create(Filename.Replace("\", "/"))
+            Using fs As IO.FileStream = IO.File.Create(Filename.Replace("\", "/"))
                 Book.Write(fs)
             End Using
         End Sub

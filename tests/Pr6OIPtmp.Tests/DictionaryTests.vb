@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>Job 18 (the dictionary update from an .xls workbook) and job 21 (the maintenance calls).</summary>

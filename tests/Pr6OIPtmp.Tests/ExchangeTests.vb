@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.IO.Compression
 
 ''' <summary>Jobs 14–17: export, import, the folder buttons and closing.</summary>

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Threading
-
 ''' <summary>
 ''' Runs the program's forms on one UI thread, as the program runs them, over a fresh copy of the
 ''' shipped database, and answers the message boxes and dialogs they show.
