@@ -22,9 +22,7 @@ Public Class AuctionTests
 
     <Fact>
     Public Sub AuctionsList_ShowsTheAuctionsWithForestryNames()
-        Exec("INSERT INTO Аукционы VALUES ('2026','29','01',#3/5/2026#,'12','1-3')")
-        Exec("INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер) VALUES ('2026','29','01',#3/5/2026#,'12','01',1)")
-        Exec("INSERT INTO ВидыИспользования (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, КодВидИсп) VALUES ('2026','29','01',#3/5/2026#,'12','01',1,'01000000')")
+        AuctionWithLots("01", 1)
         Run(Sub()
                 Dim auk As frmАукционы = OpenAuctions()
                 Assert.Equal(1, auk.dtGrid.Rows.Count)
