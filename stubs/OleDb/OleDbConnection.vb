@@ -10,7 +10,6 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Friend Sqlite As SqliteConnection
-        Friend Transaction As OleDbTransaction
         Private connString As String = ""
 
         Public Sub New()
@@ -45,8 +44,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Function BeginTransaction(level As IsolationLevel) As OleDbTransaction
-            Transaction = New OleDbTransaction(Me, Sqlite.BeginTransaction(IsolationLevel.ReadCommitted))
-            Return Transaction
+            Return New OleDbTransaction(Sqlite.BeginTransaction(IsolationLevel.ReadCommitted))
         End Function
 
         ''' <summary>The tables of the file, one TABLE_NAME a row.</summary>
@@ -60,22 +58,18 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public Class OleDbTransaction
-        Private ReadOnly owner As OleDbConnection
         Private ReadOnly inner As SqliteTransaction
 
-        Friend Sub New(connection As OleDbConnection, transaction As SqliteTransaction)
-            owner = connection
+        Friend Sub New(transaction As SqliteTransaction)
             inner = transaction
         End Sub
 
         Public Sub Commit()
             inner.Commit()
-            owner.Transaction = Nothing
         End Sub
 
         Public Sub Rollback()
             inner.Rollback()
-            owner.Transaction = Nothing
         End Sub
     End Class
 
