@@ -169,7 +169,8 @@ Public Class frmЛоты
                         .Show()
                     End With
                 ElseIf dtGrid.Columns(e.ColumnIndex).Name = "btnDelete" Then
-                    Me.m_УдалитьЗапись(e.RowIndex)
+                    ' The delete rebuilds the grid, so it runs once the grid has handled this click.
+                    BeginInvoke(New MethodInvoker(Sub() Me.m_УдалитьЗапись(e.RowIndex)))
                 Else
                     MsgBox("Ошибки в введенных аукционах, не могу перейти к вводу и редактированию лотов",
                            MsgBoxStyle.Exclamation,

@@ -386,8 +386,9 @@ Public Class frmАукционы
                         frmEditAuk.aukLes = dtGrid.Rows(e.RowIndex).Cells("КодЛесничества").Value
                         frmEditAuk.parent_ = Me
                         ' Editing is modal. The lots form below is modeless and hides this form
-                        ' instead.
-                        frmEditAuk.ShowDialog()
+                        ' instead. Both the edit and the delete below rebuild the grid, so they run
+                        ' once the grid has handled this click.
+                        BeginInvoke(New MethodInvoker(Sub() frmEditAuk.ShowDialog()))
 
                     ElseIf Me.dtGrid.Columns(e.ColumnIndex).Name = "btnAdd" Then
                         Dim frmLot = New frmЛоты()
@@ -446,7 +447,7 @@ Public Class frmАукционы
                         End If
 
                     ElseIf Me.dtGrid.Columns(e.ColumnIndex).Name = "btnDelete" Then
-                        m_УдалитьЗапись(e.RowIndex)
+                        BeginInvoke(New MethodInvoker(Sub() m_УдалитьЗапись(e.RowIndex)))
 
 
                     Else

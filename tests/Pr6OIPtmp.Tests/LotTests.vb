@@ -153,7 +153,7 @@ Public Class LotTests
                 Assert.False(e.Visible)
                 Assert.Equal(12D, Scalar("SELECT Площадь_га FROM Лоты WHERE Лот_Номер=2"))
                 Assert.Equal(2400D, Scalar("SELECT Цена_аукциона_лот FROM ВидыИспользования WHERE Лот_Номер=2"))
-                ClickCell(lots.dtGrid, "btnDelete", 2)
+                MouseClickCell(lots.dtGrid, "btnDelete", 2)
                 Assert.Equal(2, lots.dtGrid.Rows.Count)
                 lots.btn_Close.PerformClick()
                 Assert.True(GlobalVariables.frmAuk_.Visible)

@@ -141,4 +141,20 @@ Public Module Grid
         GetType(DataGridView).GetMethod(raise, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
     End Sub
+
+    ''' <summary>A left click as the mouse makes it: button down and up on the cell's painted rectangle, through the
+    ''' grid's window procedure, then what the click posted. The cell is made current first: Mono's grid scrolls
+    ''' sideways when the button goes down on a cell that is not yet current.</summary>
+    Public Sub MouseClickCell(grid As DataGridView, column As String, row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.FindForm.Refresh()
+        Dim r As Drawing.Rectangle = grid.GetCellDisplayRectangle(grid.Columns(column).Index, row, False)
+        Dim xy As New IntPtr((r.Y + r.Height \ 2) << 16 Or (r.X + r.Width \ 2))
+        Dim wndProc As MethodInfo = GetType(DataGridView).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each msg As Integer In {&H201, &H202}
+            wndProc.Invoke(grid, {Message.Create(grid.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), xy)})
+            Application.DoEvents()
+        Next
+        grid.FindForm.Refresh()
+    End Sub
 End Module
