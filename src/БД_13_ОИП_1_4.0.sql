@@ -39,6 +39,39 @@ CREATE TABLE ОбъемыЗаготовкиНеДревесины (КодСуб�
     ПлощадьУстан DECIMAL, ПлощадьФакИспольз DECIMAL, ОбъёмУстанЕжегод DECIMAL, ФактЗаготовлено DECIMAL, ФактЗаготовленоДревесины DECIMAL);
 CREATE TABLE АренднаяПлата (КодСубъектаРФ TEXT, КодЛесничества TEXT, НомерДоговора TEXT, ДатаДоговора DATETIME, Сумма DECIMAL);
 
+-- Access's relationships with cascading update and delete: an auction's lots follow its key (the lots' forestry of
+-- the auction is the auction's forestry), and a lot's use types follow the lot's seven key columns.
+CREATE TRIGGER Аукционы_Лоты_update AFTER UPDATE OF Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер ON Аукционы
+BEGIN
+    UPDATE Лоты SET Год = NEW.Год, КодСубъектаРФ = NEW.КодСубъектаРФ, КодЛесничестваАук = NEW.КодЛесничества,
+                    Аукцион_Дата = NEW.Аукцион_Дата, Аукцион_Номер = NEW.Аукцион_Номер
+    WHERE Год = OLD.Год AND КодСубъектаРФ = OLD.КодСубъектаРФ AND КодЛесничестваАук = OLD.КодЛесничества
+      AND Аукцион_Дата = OLD.Аукцион_Дата AND Аукцион_Номер = OLD.Аукцион_Номер;
+END;
+CREATE TRIGGER Аукционы_Лоты_delete AFTER DELETE ON Аукционы
+BEGIN
+    DELETE FROM Лоты
+    WHERE Год = OLD.Год AND КодСубъектаРФ = OLD.КодСубъектаРФ AND КодЛесничестваАук = OLD.КодЛесничества
+      AND Аукцион_Дата = OLD.Аукцион_Дата AND Аукцион_Номер = OLD.Аукцион_Номер;
+END;
+CREATE TRIGGER Лоты_ВидыИспользования_update
+AFTER UPDATE OF Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер ON Лоты
+BEGIN
+    UPDATE ВидыИспользования SET Год = NEW.Год, КодСубъектаРФ = NEW.КодСубъектаРФ, КодЛесничества = NEW.КодЛесничества,
+                                 Аукцион_Дата = NEW.Аукцион_Дата, Аукцион_Номер = NEW.Аукцион_Номер,
+                                 КодЛесничестваАук = NEW.КодЛесничестваАук, Лот_Номер = NEW.Лот_Номер
+    WHERE Год = OLD.Год AND КодСубъектаРФ = OLD.КодСубъектаРФ AND КодЛесничества = OLD.КодЛесничества
+      AND Аукцион_Дата = OLD.Аукцион_Дата AND Аукцион_Номер = OLD.Аукцион_Номер
+      AND КодЛесничестваАук = OLD.КодЛесничестваАук AND Лот_Номер = OLD.Лот_Номер;
+END;
+CREATE TRIGGER Лоты_ВидыИспользования_delete AFTER DELETE ON Лоты
+BEGIN
+    DELETE FROM ВидыИспользования
+    WHERE Год = OLD.Год AND КодСубъектаРФ = OLD.КодСубъектаРФ AND КодЛесничества = OLD.КодЛесничества
+      AND Аукцион_Дата = OLD.Аукцион_Дата AND Аукцион_Номер = OLD.Аукцион_Номер
+      AND КодЛесничестваАук = OLD.КодЛесничестваАук AND Лот_Номер = OLD.Лот_Номер;
+END;
+
 -- The checks' report: forestry "00" (a joint auction of the subject) is named "Аукцион субъекта".
 CREATE VIEW m_ВзятьКонтроль AS
     SELECT К.Аукцион_Номер, К.Аукцион_Дата, COALESCE(Л.НаименованиеЛесничества, 'Аукцион субъекта') AS НаименованиеЛесничества,

@@ -35,10 +35,10 @@ Public Class AuctionTests
     End Sub
 
     <Fact>
-    Public Sub AddAndEditAuction_SavesItAndSelectsIt()
+    Public Sub AddAndEditAuction_SavesItAndSelectsIt_ItsLotsFollow()
+        AuctionWithLots("01", 1)
         Run(Sub()
                 Dim auk As frmАукционы = OpenAuctions()
-                AddAuction(auk, "12", New Date(2026, 3, 5))
                 AddAuction(auk, "14", New Date(2026, 4, 1))
                 Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Аукционы WHERE Год='2026' AND КодЛесничества='01'"))
                 Assert.Equal(2, auk.dtGrid.Rows.Count)
@@ -52,6 +52,10 @@ Public Class AuctionTests
                 Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Аукционы WHERE Аукцион_Номер='13' AND Аукцион_Дата=#3/6/2026#"))
                 Assert.Equal("13", auk.dtGrid.SelectedRows(0).Cells("Аукцион_Номер").Value)
             End Sub)
+        For Each table As String In {"Лоты", "ВидыИспользования"}
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM " & table & " WHERE Аукцион_Номер='13' AND Аукцион_Дата=#3/6/2026#"))
+            Assert.Equal(1, Scalar("SELECT COUNT(*) FROM " & table))
+        Next
     End Sub
 
     <Fact>
@@ -71,10 +75,10 @@ Public Class AuctionTests
     End Sub
 
     <Fact>
-    Public Sub DeleteAuction_RemovesTheRowAfterConfirmation()
+    Public Sub DeleteAuction_RemovesTheRowAndItsLotsAfterConfirmation()
+        AuctionWithLots("01", 1, 2)
         Run(Sub()
                 Dim auk As frmАукционы = OpenAuctions()
-                AddAuction(auk, "12", New Date(2026, 3, 5))
                 AddAuction(auk, "14", New Date(2026, 4, 1))
                 MouseClickCell(auk.dtGrid, "btnDelete", 0)
                 Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Аукционы"))
@@ -83,6 +87,8 @@ Public Class AuctionTests
                 Assert.Equal("14", Scalar("SELECT Аукцион_Номер FROM Аукционы"))
                 Assert.Equal(1, auk.dtGrid.Rows.Count)
             End Sub, DialogResult.No, DialogResult.Yes)
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Лоты"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ВидыИспользования"))
     End Sub
 
     ''' <summary>An auction of forestry les on 5 March 2026 numbered 12, with one use type on each of its lots.</summary>
@@ -103,19 +109,29 @@ Public Class AuctionTests
     End Sub
 
     <Fact>
-    Public Sub MergeAuctions_AtSubjectLevel_MakesOneJointAuctionHoldingAllLots()
+    Public Sub MergeAuctions_AtSubjectLevel_MakesOneJointAuctionHoldingAllLots_AcrossReopeningAndRestart()
         AuctionWithLots("01", 1, 2)
-        AuctionWithLots("02", 3)
+        AuctionWithLots("02", 3, 5)
         Run(Sub()
                 Dim auk As frmАукционы = OpenAuctions("00")
                 Assert.Equal(2, auk.dtGrid.Rows.Count)
                 TickAllAndMerge(auk)
                 Assert.Equal(1, auk.dtGrid.Rows.Count)
+                auk.btn_Close.PerformClick()
+                Dim main As frmГлавная = Application.OpenForms.OfType(Of frmГлавная).Single
+                main.btn_Договоры.PerformClick()
+                GlobalVariables.frmAuk_.btn_Close.PerformClick()
+                main.Dispose()
+                Pr_6OIP_tmp.My.MyProject.Forms.frmГлавная = Nothing
+                Start().btn_Договоры.PerformClick()
+                Assert.Equal(1, GlobalVariables.frmAuk_.dtGrid.Rows.Count)
             End Sub)
+        Assert.Empty(Shown)
         Dim merged As DataRow = Rows("SELECT * FROM Аукционы").Rows(0)
-        Assert.Equal({"00", "12", "1-3"}, {merged("КодЛесничества"), merged("Аукцион_Номер"), merged("ПереченьЛотов")})
-        Assert.Equal(3, Scalar("SELECT COUNT(*) FROM Лоты WHERE КодЛесничестваАук='00'"))
-        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Лоты WHERE КодЛесничестваАук='00' AND КодЛесничества='02'"))
+        Assert.Equal({"00", "12", "1-3, 5"}, {merged("КодЛесничества"), merged("Аукцион_Номер"), merged("ПереченьЛотов")})
+        Assert.Equal(4, Scalar("SELECT COUNT(*) FROM Лоты WHERE КодЛесничестваАук='00'"))
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Лоты WHERE КодЛесничестваАук='00' AND КодЛесничества='02'"))
+        Assert.Equal(4, Scalar("SELECT COUNT(*) FROM ВидыИспользования WHERE КодЛесничестваАук='00'"))
     End Sub
 
     <Fact>

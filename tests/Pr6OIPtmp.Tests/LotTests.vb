@@ -159,6 +159,7 @@ Public Class LotTests
                 Assert.True(GlobalVariables.frmAuk_.Visible)
             End Sub, DialogResult.Yes, DialogResult.Yes)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Лоты WHERE Лот_Номер=3"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ВидыИспользования WHERE Лот_Номер=3"))
         Assert.Equal("1-2", Scalar("SELECT ПереченьЛотов FROM Аукционы"))
     End Sub
 
