@@ -386,7 +386,7 @@ Partial Public Class frmВводЛлот
   End Sub
 
   ''' <summary>
-  ''' Zeros in the numeric columns are shown as blanks.
+  ''' Zeros in the numeric columns are shown as blanks; the cell's value stays 0.
   ''' </summary>
   Private Sub dtGrid_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dtGrid.CellFormatting
 
@@ -399,10 +399,11 @@ Partial Public Class frmВводЛлот
          .Contains(dtGrid.Columns(e.ColumnIndex).Name) Then
 
           If sender.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value Then Exit Sub
-          ' Late-bound comparison, so a numeric 0 matches "0" too. Setting Value here raises
-          ' CellValueChanged.
+          ' Late-bound comparison, so a numeric 0 matches "0" too. Only the shown text is
+          ' blanked, so the bound table and CellValueChanged are left alone.
           If sender.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "0" Then
-            sender.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = DBNull.Value
+            e.Value = ""
+            e.FormattingApplied = True
           End If
 
         End If

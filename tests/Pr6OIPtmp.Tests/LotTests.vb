@@ -48,6 +48,7 @@ Public Class LotTests
                 FillLot(f, "1")
                 Assert.Equal(10D, Cell(f, "41000000", "УстЕжОбъём"))
                 Assert.Equal(2500D, Cell(f, "41000000", "Цена_аукциона_лот"))
+                Application.DoEvents() ' the form paints, as it does before a user can press Save
                 f.btnSave.PerformClick()
                 Assert.False(f.Visible)
                 Assert.Equal(1, lots.dtGrid.Rows.Count)
@@ -136,23 +137,33 @@ Public Class LotTests
                 For Each n As String In {"1", "2", "3"}
                     Dim f As frmВводЛлот = NewLot(lots)
                     FillLot(f, n, If(n = "2", "1", "3"), If(n = "2", "04", "03"))
-                    If n = "2" Then SetCell(f, "41000000", "Цена_аукциона_ед", 200)
+                    If n = "2" Then
+                        SetCell(f, "41000000", "Цена_аукциона_ед", 200)
+                        SetCell(f, "01000000", "Площадь_га", 10)
+                        SetCell(f, "01000000", "УстЕжОбъём", 150)
+                        For Each price As String In {"Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед"}
+                            SetCell(f, "01000000", price, 60)
+                        Next
+                    End If
                     f.Chbx_replay.Checked = (n = "2")
                     f.btnSave.PerformClick()
                 Next
                 Assert.Equal(3, lots.dtGrid.Rows.Count)
                 ClickCell(lots.dtGrid, "btnEdit", 1)
                 Dim e As frmВводЛлот = Application.OpenForms.OfType(Of frmВводЛлот).Single(Function(x) x.Visible)
-                Assert.Equal({"2", "10", "1", "04", "ООО ""Северный лес""", "За единицу измерения", "200"},
+                Assert.Equal({"2", "10", "1", "04", "ООО ""Северный лес""", "За единицу измерения", "1100"},
                              {e.txtbox_NumLot.Text, e.txtbox_Sqrl.Text, e.txtbox_Z.Text, e.cmbox_WinnerMode.SelectedValue, e.cmbox_Org.Text, e.cmbox_Ed.SelectedItem, e.txtbox_Price13.Text})
                 Assert.True(e.Chbx_replay.Checked)
+                Application.DoEvents() ' the form paints; zeros are shown blank, the stored totals stay
                 Assert.Equal(200D, CDec(Cell(e, "41000000", "Цена_аукциона_ед")))
+                Assert.Equal({150D, 9000D}, {CDec(Cell(e, "01000000", "УстЕжОбъём")), CDec(Cell(e, "01000000", "Цена_аукциона_лот"))})
                 e.txtbox_Sqrl.Text = "12"
                 SetCell(e, "41000000", "Площадь_га", 12)
                 e.btnSave.PerformClick()
                 Assert.False(e.Visible)
                 Assert.Equal(12D, Scalar("SELECT Площадь_га FROM Лоты WHERE Лот_Номер=2"))
-                Assert.Equal(2400D, Scalar("SELECT Цена_аукциона_лот FROM ВидыИспользования WHERE Лот_Номер=2"))
+                Assert.Equal(2400D, Scalar("SELECT Цена_аукциона_лот FROM ВидыИспользования WHERE Лот_Номер=2 AND КодВидИсп='41000000'"))
+                Assert.Equal(9000D, Scalar("SELECT Цена_аукциона_лот FROM ВидыИспользования WHERE Лот_Номер=2 AND КодВидИсп='01000000'"))
                 MouseClickCell(lots.dtGrid, "btnDelete", 2)
                 Assert.Equal(2, lots.dtGrid.Rows.Count)
                 lots.btn_Close.PerformClick()
