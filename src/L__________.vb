@@ -386,14 +386,6 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 End If
 
                 If strLesCode = "*" Then
-                    fname = strDateFileName & "\Форма 6-ОИП_Свод_" & strSubName & "_" & codeSub & ".xlsx"
-                Else
-                    fname = strDateFileName & "\Форма 6-ОИП_Свод_" & strSubName & "_" & codeSub & "_" & strLesCode & ".xlsx"
-                End If
-
-                If Dir(fname) <> "" Then Kill(fname)
-
-                If strLesCode = "*" Then
                     mySQL0 = "SELECT Договоры.КодСубъектаРФ, Договоры.КодЛесничества, Договоры.НомерДоговора, Договоры.ДатаДоговора, Словарь_СубъектовРФ.НаименованиеСубъектаРФ " &
                             " FROM Договоры INNER JOIN Словарь_СубъектовРФ ON Договоры.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ " &
                             " WHERE (((Договоры.КодСубъектаРФ)='" & codeSub & "'));"
@@ -408,8 +400,17 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 rowCur = 0
                 While rdr1.Read
                     rowCur += 1
+                    strSubName = rdr1(4).ToString
                 End While
                 rdr1.Close()
+
+                If strLesCode = "*" Then
+                    fname = strDateFileName & "\Форма 6-ОИП_Свод_" & strSubName & "_" & codeSub & ".xlsx"
+                Else
+                    fname = strDateFileName & "\Форма 6-ОИП_Свод_" & strSubName & "_" & codeSub & "_" & strLesCode & ".xlsx"
+                End If
+
+                If Dir(fname) <> "" Then Kill(fname)
 
                 ' Contracts are only counted here, to stop before Excel is started when the
                 ' selection is empty. The Using block still disposes the connection on Exit Sub.
