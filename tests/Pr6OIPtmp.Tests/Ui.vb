@@ -147,7 +147,6 @@ Public Module Grid
     ''' sideways when the button goes down on a cell that is not yet current.</summary>
     Public Sub MouseClickCell(grid As DataGridView, column As String, row As Integer)
         grid.CurrentCell = grid.Rows(row).Cells(column)
-        grid.FindForm.Refresh()
         Dim r As Drawing.Rectangle = grid.GetCellDisplayRectangle(grid.Columns(column).Index, row, False)
         Dim xy As New IntPtr((r.Y + r.Height \ 2) << 16 Or (r.X + r.Width \ 2))
         Dim wndProc As MethodInfo = GetType(DataGridView).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -155,6 +154,5 @@ Public Module Grid
             wndProc.Invoke(grid, {Message.Create(grid.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), xy)})
             Application.DoEvents()
         Next
-        grid.FindForm.Refresh()
     End Sub
 End Module
