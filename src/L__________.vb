@@ -16,6 +16,10 @@ Module L_Аналитика
                 Dim strExelFileOpen As String
                 Dim myXL As Object
                 Dim j, l1, l2, l3, l4 As Integer
+                ' Joins each lot to the highest Цена_аукциона_ед of its auction, as the lot query below
+                ' does, so that the row count takes only the lots that are written.
+                Dim strМахЦенаЛоты As String = " INNER JOIN (SELECT Год, КодСубъектаРФ, Аукцион_Номер, КодЛесничестваАук, MAX(Цена_аукциона_ед) AS Мах_Цена_аукциона_ед FROM Лоты GROUP BY Год, КодСубъектаРФ, Аукцион_Номер, КодЛесничестваАук) AS АУ " &
+                    "ON (Лоты.Год = АУ.Год AND Лоты.КодСубъектаРФ = АУ.КодСубъектаРФ AND Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Лоты.КодЛесничестваАук = АУ.КодЛесничестваАук AND Лоты.Цена_аукциона_ед = АУ.Мах_Цена_аукциона_ед) "
 
                 strExelFileOpen = strCurPath & "\Шаблоны\13-ОИП_таблица_1_шаблон.xlsx"
                 If Dir(strExelFileOpen) = "" Then
@@ -69,7 +73,7 @@ Module L_Аналитика
 
                     mySQL = "SELECT Лоты.Год, Лоты.КодСубъектаРФ, " &
                     "Лоты.Аукцион_Дата, Лоты.КодЛесничестваАук, Лоты.Аукцион_Номер, Лоты.Лот_Номер, Лоты.КодЛесничества " &
-                    " FROM Лоты " &
+                    " FROM Лоты" & strМахЦенаЛоты &
                     " WHERE(((Лоты.Год) = '" & codeYear & "') " &
                     "And ((Лоты.КодСубъектаРФ) = '" & codeSub & "')) " &
                     " ORDER BY Лоты.Аукцион_Дата, Лоты.КодЛесничестваАук, Лоты.Аукцион_Номер, Лоты.Лот_Номер;"
@@ -83,7 +87,8 @@ Module L_Аналитика
                     rdr.Close()
 
                     mySQL = "SELECT Сп_ВидИспользования.Вид3, L_1_раздел_итог.Площадь_га, L_1_раздел_итог.УстЕжОбъём, Сп_ВидИспользования.ЕдИзм, L_1_раздел_итог.Цена_нач_ставка_ед, L_1_раздел_итог.Цена_начальная_ед, L_1_раздел_итог.Цена_аукциона_ед, L_1_раздел_итог.Цена_нач_ставка_лот, L_1_раздел_итог.Цена_начальная_лот, L_1_раздел_итог.Цена_аукциона_лот " &
-                    " FROM L_1_раздел_итог LEFT JOIN Сп_ВидИспользования ON L_1_раздел_итог.КодВидИсп = Сп_ВидИспользования.КодВидИсп" &
+                    " FROM ((L_1_раздел_итог INNER JOIN Лоты ON (L_1_раздел_итог.Год = Лоты.Год AND L_1_раздел_итог.КодСубъектаРФ = Лоты.КодСубъектаРФ AND L_1_раздел_итог.КодЛесничестваАук = Лоты.КодЛесничестваАук AND L_1_раздел_итог.Аукцион_Дата = Лоты.Аукцион_Дата AND L_1_раздел_итог.Аукцион_Номер = Лоты.Аукцион_Номер AND L_1_раздел_итог.Лот_Номер = Лоты.Лот_Номер))" & strМахЦенаЛоты &
+                    ") LEFT JOIN Сп_ВидИспользования ON L_1_раздел_итог.КодВидИсп = Сп_ВидИспользования.КодВидИсп" &
                     " WHERE (((L_1_раздел_итог.Год)='" & codeYear & "') AND " &
                     "((L_1_раздел_итог.КодСубъектаРФ)='" & codeSub & "')) and ((L_1_раздел_итог.УстЕжОбъём)<>0) ORDER BY L_1_раздел_итог.Аукцион_Дата, L_1_раздел_итог.Лот_Номер;"
                     cmd = New OleDbCommand(mySQL, myConn)
@@ -93,10 +98,10 @@ Module L_Аналитика
                     End While
                     rdr.Close()
 
-                    ' j now holds one row per lot plus one per detail line with a nonzero
-                    ' УстЕжОбъём. The template already has row 15, so j - 1 rows are inserted. For
-                    ' 3 lots with 5 detail lines, j = 8 and 7 rows are added, giving rows 15 to
-                    ' 22.
+                    ' j now holds one row per written lot plus one per detail line of those lots
+                    ' with a nonzero УстЕжОбъём. The template already has row 15, so j - 1 rows
+                    ' are inserted. For 3 lots with 5 detail lines, j = 8 and 7 rows are added,
+                    ' giving rows 15 to 22.
                     If j > 1 Then
                         For l3 = 1 To j - 1
                             ' Shift -4121 is xlShiftDown and CopyOrigin 1 is
@@ -170,6 +175,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                         While rdr1.Read
                             l4 = l4 + 1
                         End While
+                        rdr1.Close()
                         If l4 <> 0 Then
                             ' The detail lines start at column 8, on the row below the lot row.
                             Call CFRXLOut(myWS, mySQL, l1, 8)
@@ -186,7 +192,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                     '-----------------------
                     mySQL = "SELECT Лоты.Год, Лоты.КодСубъектаРФ, " &
                             "Лоты.Аукцион_Дата, Лоты.КодЛесничестваАук, Лоты.Аукцион_Номер, Лоты.Лот_Номер, Лоты.КодЛесничества " &
-                            " FROM Лоты " &
+                            " FROM Лоты" & strМахЦенаЛоты &
                             " WHERE(((Лоты.Год) = '" & codeYear & "') And ((Лоты.КодСубъектаРФ) = '" & codeSub & "') And ((Лоты.КодЛесничестваАук) = '" & codeLes & "')) " &
                             " ORDER BY Лоты.Аукцион_Дата, Лоты.КодЛесничестваАук, Лоты.Аукцион_Номер, Лоты.Лот_Номер;"
                     cmd = New OleDbCommand(mySQL, myConn)
@@ -198,7 +204,8 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                     rdr.Close()
 
                     mySQL = "SELECT Сп_ВидИспользования.Вид3, L_1_раздел_итог.Площадь_га, L_1_раздел_итог.УстЕжОбъём, Сп_ВидИспользования.ЕдИзм, L_1_раздел_итог.Цена_нач_ставка_ед, L_1_раздел_итог.Цена_начальная_ед, L_1_раздел_итог.Цена_аукциона_ед, L_1_раздел_итог.Цена_нач_ставка_лот, L_1_раздел_итог.Цена_начальная_лот, L_1_раздел_итог.Цена_аукциона_лот " &
-                    " FROM L_1_раздел_итог LEFT JOIN Сп_ВидИспользования ON L_1_раздел_итог.КодВидИсп = Сп_ВидИспользования.КодВидИсп" &
+                    " FROM ((L_1_раздел_итог INNER JOIN Лоты ON (L_1_раздел_итог.Год = Лоты.Год AND L_1_раздел_итог.КодСубъектаРФ = Лоты.КодСубъектаРФ AND L_1_раздел_итог.КодЛесничестваАук = Лоты.КодЛесничестваАук AND L_1_раздел_итог.Аукцион_Дата = Лоты.Аукцион_Дата AND L_1_раздел_итог.Аукцион_Номер = Лоты.Аукцион_Номер AND L_1_раздел_итог.Лот_Номер = Лоты.Лот_Номер))" & strМахЦенаЛоты &
+                    ") LEFT JOIN Сп_ВидИспользования ON L_1_раздел_итог.КодВидИсп = Сп_ВидИспользования.КодВидИсп" &
                     " WHERE (((L_1_раздел_итог.Год)='" & codeYear & "') AND " &
                     "((L_1_раздел_итог.КодСубъектаРФ)='" & codeSub & "')) and ((L_1_раздел_итог.УстЕжОбъём)<>0) " &
                      " And ((L_1_раздел_итог.КодЛесничестваАук) = '" & codeLes & "') " &
@@ -270,6 +277,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                         While rdr1.Read
                             l4 = l4 + 1
                         End While
+                        rdr1.Close()
                         If l4 <> 0 Then
                             Call CFRXLOut(myWS, mySQL, l1, 8)
                         End If
@@ -314,7 +322,8 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
             Try
                 myConn.Open()
                 Dim strSubCode As String = codeSub
-                Dim strLesCode As String = codeLes
+                ' The subject level ("00" in the settings) takes every forestry of the subject, "*".
+                Dim strLesCode As String = IIf(codeLes = "00", "*", codeLes)
                 Dim mySQL0 As String = ""
                 Dim cmd As OleDbCommand
                 Dim fname As String
@@ -342,6 +351,9 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 ' fileSheet1. The totals row sits 42 rows below it.
                 Dim rowArray As New List(Of Integer) From {13, 5, 5}
                 Dim mySQL1, mySQL2, mySQL3 As String
+                ' The queries below take the contracts of the subject and of the forestry, or of every
+                ' forestry ("%") for the whole subject.
+                Dim strЛесничества As String = IIf(strLesCode = "*", "%", strLesCode)
                 Dim cmd1 As OleDbCommand
                 Dim rdr1 As OleDbDataReader
                 ' Every template in fileArray has to exist before any Excel work begins.
@@ -360,17 +372,19 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                  "SELECT L_6_ОИП_Свод.КодСтроки, L_6_ОИП_Свод.КолДоговоров, L_6_ОИП_Свод.[Sum-SqrAll], L_6_ОИП_Свод.[Sum-ПлощадьФакИспольз], L_6_ОИП_Свод.[Sum-ВсегоУстВсего], L_6_ОИП_Свод.[Sum-ВсегоФактВсего], L_6_ОИП_Свод.ВсегоФактВсегоНедрев " &
                  " FROM (SELECT 10 AS КодСтроки, Count(Договоры.НомерДоговора) AS [КолДоговоров], Sum(Договоры.SqrAll) AS [Sum-SqrAll], Sum(ОбъемыЗаготовкиДревесины.ПлощадьФакИспольз) AS [Sum-ПлощадьФакИспольз], Sum(ОбъемыЗаготовкиДревесины.ВсегоУстВсего) AS [Sum-ВсегоУстВсего], Sum(ОбъемыЗаготовкиДревесины.ВсегоФактВсего) AS [Sum-ВсегоФактВсего], 0 AS ВсегоФактВсегоНедрев, Договоры.КодВидПраваПользования " &
                  " FROM Договоры INNER JOIN ОбъемыЗаготовкиДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиДревесины.КодСубъектаРФ) " &
+                 "WHERE Договоры.КодСубъектаРФ=? AND Договоры.КодЛесничества Like ? " &
                  "GROUP BY ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов, 10, 0, Договоры.КодВидПраваПользования" &
                  " HAVING(((ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов) = '01000')) " &
                  "UNION SELECT Val(Left([КодВидИcпользованияЛесов],3)) AS КодСтроки, Count(ОбъемыЗаготовкиНеДревесины.НомерДоговора) AS [Count-НомерДоговора], Sum(ОбъемыЗаготовкиНеДревесины.ПлощадьУстан) AS [Sum-SqrAll], Sum(ОбъемыЗаготовкиНеДревесины.ПлощадьФакИспольз) AS [Sum-ПлощадьФакИспольз], Sum(ОбъемыЗаготовкиНеДревесины.ОбъёмУстанЕжегод) AS [Sum-ОбъёмУстанЕжегод], Sum(ОбъемыЗаготовкиНеДревесины.ФактЗаготовлено) AS [Sum-ФактЗаготовлено], Sum(ОбъемыЗаготовкиНеДревесины.ФактЗаготовленоДревесины) AS [Sum-ФактЗаготовленоДревесины], Договоры.КодВидПраваПользования" &
                  " FROM Договоры INNER JOIN ОбъемыЗаготовкиНеДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ)" &
+                 " WHERE Договоры.КодСубъектаРФ=? AND Договоры.КодЛесничества Like ?" &
                  " GROUP BY Val(Left([КодВидИcпользованияЛесов],3)), Договоры.КодВидПраваПользования) as L_6_ОИП_Свод WHERE (((L_6_ОИП_Свод.КодВидПраваПользования)='{0}'));"
                 mySQL2 = "SELECT Sum(ОбъемыЗаготовкиНеДревесины.ФактЗаготовленоДревесины) AS [Sum-ФактЗаготовленоДревесины] " &
                 " FROM Договоры INNER JOIN ОбъемыЗаготовкиНеДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ)" &
-                " WHERE (((Договоры.КодВидПраваПользования)='{0}'));"
+                " WHERE (((Договоры.КодВидПраваПользования)='{0}')) AND Договоры.КодСубъектаРФ=? AND Договоры.КодЛесничества Like ?;"
                 mySQL3 = "SELECT Count(Договоры.НомерДоговора) AS [Count-НомерДоговора], Sum(Договоры.SqrAll) AS [Sum-SqrAll] " &
                 " FROM Договоры " &
-                " WHERE (((Договоры.КодВидПраваПользования)='{0}'));"
+                " WHERE (((Договоры.КодВидПраваПользования)='{0}')) AND Договоры.КодСубъектаРФ=? AND Договоры.КодЛесничества Like ?;"
 
                 ' "*" means the whole subject. Otherwise every row of с_Вход joined to the
                 ' forestry dictionary adds its name, each followed by " лесничество".
@@ -443,6 +457,8 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                         ' fileSheet1 must therefore be code 1, 2, 3: Аренда, ПБП, БП.
                         mySQL0 = String.Format(mySQL1, j + 1)
                         cmd = New OleDbCommand(mySQL0, myConn)
+                        cmd.Parameters.AddWithValue("@КодСубъектаРФ", codeSub) : cmd.Parameters.AddWithValue("@КодЛесничества", strЛесничества)
+                        cmd.Parameters.AddWithValue("@КодСубъектаРФ2", codeSub) : cmd.Parameters.AddWithValue("@КодЛесничества2", strЛесничества)
                         rdr = cmd.ExecuteReader
                         While rdr.Read
                             ' Every row of the block, including the totals row at offset 42, is
@@ -462,6 +478,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
 
                         mySQL0 = String.Format(mySQL2, j + 1)
                         cmd = New OleDbCommand(mySQL0, myConn)
+                        cmd.Parameters.AddWithValue("@КодСубъектаРФ", codeSub) : cmd.Parameters.AddWithValue("@КодЛесничества", strЛесничества)
                         rdr = cmd.ExecuteReader
                         While rdr.Read
                             ' The totals row gets, in column 9, the wood harvested under
@@ -474,6 +491,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
 
                         mySQL0 = String.Format(mySQL3, j + 1)
                         cmd = New OleDbCommand(mySQL0, myConn)
+                        cmd.Parameters.AddWithValue("@КодСубъектаРФ", codeSub) : cmd.Parameters.AddWithValue("@КодЛесничества", strЛесничества)
                         rdr = cmd.ExecuteReader
                         While rdr.Read
                             myWS.cells(rowArray(j) + 42, 4).value = rdr(0)

@@ -94,6 +94,8 @@ Public Class frmЛоты
                         bsGrid = New BindingSource(ds, "Лоты")
                         bdNavigator.BindingSource = bsGrid
                         .DataSource = bsGrid
+                        ' The new BindingSource takes the forestry chosen in cmb_Лесничество again.
+                        m_Фильтры()
                     End With
                 Catch ex As Exception
                     MsgBox("Ошибки в данных: " & ex.Message, MsgBoxStyle.Exclamation, "Ошибки в данных")
@@ -142,6 +144,7 @@ Public Class frmЛоты
     End Sub
 
     Private Sub dtGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid.CellContentClick
+        If e.RowIndex = -1 Then Exit Sub
         Try
             If Not dtGrid.Rows(e.RowIndex).IsNewRow And {"btnAdd", "btnEdit", "btnDelete"}.Contains(dtGrid.Columns(e.ColumnIndex).Name) Then
                 If dtGrid.Columns(e.ColumnIndex).Name = "btnEdit" Then
@@ -178,6 +181,7 @@ Public Class frmЛоты
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
         End Try
     End Sub
 

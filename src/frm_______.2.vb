@@ -124,7 +124,7 @@ Partial Public Class frmВводЛлот
 
                     For Each col In ColumnsName
                         Dim col_key_value = col
-                        Dim VIEmptyPrice = From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of Decimal?)(col_key_value.Key) Is Nothing And Not (cdlotOs = "01" And col_key_value.Value = "цена по итогам аукциона") Select r_.Field(Of String)("КодСтроки")
+                        Dim VIEmptyPrice = From r_ In ds.Tables("ВидыИспользования") Where VIfull.Contains(r_) AndAlso r_.Field(Of Decimal?)(col_key_value.Key) Is Nothing And Not (cdlotOs = "01" And col_key_value.Value = "цена по итогам аукциона") Select r_.Field(Of String)("КодСтроки")
                         StrError = VIEmptyPrice.ToList()
                         If StrError.Count > 0 Then
                             Throw New Pr_6OIP_tmp.MyException(String.Format("По одному из заполненных видов использования (в строке {1}) не введена {0}", col_key_value.Value, StrError(0)))
@@ -145,7 +145,7 @@ Partial Public Class frmВводЛлот
                     StrError = VIEmptySqrlL.ToList()
                     If StrError.Count > 0 Then
                         Dim Sqrall_Vl As List(Of Decimal?) = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп") Like "*000000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
-                        If Sqrall_Vl.Count > 0 AndAlso Sqrall_Vl.Sum() < Sqrl_ Then Throw New Pr_6OIP_tmp.MyException(String.Format("Общая площадь по лоту меньше, чем сумма площадей видов использования"))
+                        If Sqrall_Vl.Count > 0 AndAlso Sqrall_Vl.Sum() > Sqrl_ Then Throw New Pr_6OIP_tmp.MyException(String.Format("Общая площадь по лоту меньше, чем сумма площадей видов использования"))
                     End If
 
                     Dim SumSqrl_ As Decimal = 0
@@ -153,10 +153,10 @@ Partial Public Class frmВводЛлот
                     Dim SqrlS As List(Of Decimal?)
                     For Each clf In {"14", "23", "33"}
                         clfr = clf
-                        SqrlS = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = clfr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4, 12) <> "00000000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
+                        SqrlS = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = clfr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4) <> "0000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
                         SumSqrl_ = 0
                         If SqrlS.Count > 0 Then SumSqrl_ = SqrlS(0)
-                        Dim SqrlV = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = clfr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4, 12) = "00000000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
+                        Dim SqrlV = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = clfr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4) = "0000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
                         If SqrlV.Sum() < SumSqrl_ Then Throw New Pr_6OIP_tmp.MyException(String.Format("Сумма площадей по подвидам использования меньше площади по виду использования (в строке 0{0}0) меньше, чем площадь одного из входящих в него подвидов использования", (Integer.Parse(clfr.Substring(0, 1)) + 1).ToString))
                     Next
 
@@ -166,10 +166,10 @@ Partial Public Class frmВводЛлот
                     Dim SumA As List(Of Decimal?)
                     For Each c In {"14", "23", "33"}
                         cr = c
-                        SumA = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = cr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4, 12) = "00000000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
+                        SumA = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = cr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4) = "0000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing Select r_.Field(Of Decimal?)("Площадь_га")).ToList
                         SumL = 0
                         If SumA.Count > 0 Then SumL = SumA(0)
-                        Dim SumSub = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = cr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4, 12) <> "00000000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing AndAlso r_.Field(Of Decimal?)("Площадь_га") > SumL Select r_.Field(Of Decimal?)("Площадь_га")).ToList
+                        Dim SumSub = (From r_ In ds.Tables("ВидыИспользования") Where r_.Field(Of String)("КодВидИсп").Length = 8 AndAlso r_.Field(Of String)("КодВидИсп").Substring(2, 2) = cr AndAlso r_.Field(Of String)("КодВидИсп").Substring(4) <> "0000" AndAlso r_.Field(Of Decimal?)("Площадь_га") IsNot Nothing AndAlso r_.Field(Of Decimal?)("Площадь_га") > SumL Select r_.Field(Of Decimal?)("Площадь_га")).ToList
                         If SumSub.Count > 0 Then Throw New Pr_6OIP_tmp.MyException(String.Format("Площадь по одному из видов использования (в строке 0{0}0) меньше, чем площадь одного из входящих в него подвидов использования", (Integer.Parse(cr.Substring(0, 1)) + 1).ToString))
                     Next
 

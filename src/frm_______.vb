@@ -78,9 +78,9 @@ Public Class frmГлавная
         m_ПочиститьОбновить("ЧистПустАукц")
         Dim str As String = ""
         str = m_ЗаполнитьКонтроль(True)
-        ' This handler has no Try, so a non-empty control result escapes it and the report is not
-        ' built.
-        If str <> "" Then Throw New MyException(str)
+        ' A non-empty control result is the error that stopped the control; it is shown and the
+        ' report is not built.
+        If str <> "" Then MsgBox(str, MsgBoxStyle.Exclamation, "Ошибки") : Exit Sub
         Call L_Отчёт_Раздел_1()
     End Sub
     Private Sub btn_Импорт_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Импорт.Click
@@ -139,9 +139,9 @@ Public Class frmГлавная
         m_ПочиститьОбновить("ЧистПустАукц")
         Dim str As String = ""
         str = m_ЗаполнитьКонтроль(False)
-        ' This handler has no Try, so a non-empty control result escapes it. The archive folder is
-        ' then neither created nor opened, and no file is written.
-        If str <> "" Then Throw New MyException(str)
+        ' A non-empty control result is the error that stopped the control; it is shown, and the
+        ' archive folder is then neither created nor opened, and no file is written.
+        If str <> "" Then MsgBox(str, MsgBoxStyle.Exclamation, "Ошибки") : Exit Sub
         If System.IO.Directory.Exists((Application.StartupPath & "\АрхивыДляПересылки")) = False Then
             Call System.IO.Directory.CreateDirectory(Application.StartupPath & "\АрхивыДляПересылки")
         End If

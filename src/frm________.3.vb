@@ -82,6 +82,7 @@ Partial Public Class frmВводЛлот
                 cmbox_Org.Items.Clear()
                 cmbox_Org.Items.AddRange(sp_org)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
             Finally
                 con.Close()
             End Try
@@ -101,6 +102,7 @@ Partial Public Class frmВводЛлот
                     .SelectedIndex = 0
                 End With
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
             Finally
                 con.Close()
             End Try

@@ -130,7 +130,8 @@ Partial Public Class frmВводЛлот
 
             '- 'Цена' -
 
-            If dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value.ToString = "" Then Exit Sub
+            ' An empty or zero volume gives nothing to convert with, as above.
+            If dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value.ToString = "" OrElse CDec(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value) = 0 Then Exit Sub
             Dim edObjem As Decimal = 0
             edObjem = CType(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, Decimal)
 
@@ -232,12 +233,12 @@ Partial Public Class frmВводЛлот
                 ' An empty price converts as 0.
                 Dim edPrice As Decimal = CType(IIf(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value, 0, dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), Decimal)
                 dtGrid.Rows(e.RowIndex).Cells(fromColName).Value = _
-                                                     Math.Round(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), edPrice * edSquare, edPrice / edSquare), _
+                                                     Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), edPrice * edSquare, edPrice / edSquare), _
                                                                 2)
 
-                If fromColName = "Цена_нач_ставка_ед" Then
+                If fromColName.StartsWith("Цена_нач_ставка_") Then
                   Price01_ = CType(dtGrid.Rows(e.RowIndex).Cells(fromColName).Value, Decimal)
-                ElseIf fromColName = "Цена_начальная_ед" Then
+                ElseIf fromColName.StartsWith("Цена_начальная_") Then
                   Price02_ = CType(dtGrid.Rows(e.RowIndex).Cells(fromColName).Value, Decimal)
                 Else
                   Price03_ = CType(dtGrid.Rows(e.RowIndex).Cells(fromColName).Value, Decimal)

@@ -126,16 +126,18 @@ Public Class frmАукционы
 
                     With dtGrid
                         dtGrid.Columns.Clear()
-                        ' A new BindingSource has no filter. After a reload the district choice in
-                        ' cmb_Лесничество is only applied again when m_Фильтры runs.
+                        ' A new BindingSource has no filter, so the district choice in
+                        ' cmb_Лесничество is applied to it again.
                         bsGrid = New BindingSource(ds, "Аукционы")
                         bdNavigator.BindingSource = bsGrid
                         .DataSource = bsGrid
+                        m_Фильтры()
                     End With
 
                 Catch ex As Exception
-                    ' A load failure returns False without a message. The Load handler then raises
-                    ' its own error and closes the form.
+                    ' A load failure is shown and returns False. The Load handler then raises its
+                    ' own error and closes the form.
+                    MsgBox("Ошибки в данных: " & ex.Message, MsgBoxStyle.Exclamation, "Ошибки в данных")
                     Return False
                 End Try
             End Using
@@ -315,7 +317,7 @@ Public Class frmАукционы
         dtGrid.Rows(e.RowIndex).ErrorText = e.Exception.Message
 
         If e.Context = (DataGridViewDataErrorContexts.Parsing Or DataGridViewDataErrorContexts.Commit) _
-           Or DataGridViewDataErrorContexts.Commit _
+           Or e.Context = DataGridViewDataErrorContexts.Commit _
            Or e.Context = DataGridViewDataErrorContexts.CurrentCellChange Then
 
             MsgBox("Введенное значение не соответствует типу поля!" & vbNewLine & vbNewLine &
@@ -326,11 +328,11 @@ Public Class frmАукционы
             If ds.Tables("Аукционы").Columns(e.ColumnIndex).DataType.ToString = "System.DateTime" Then
                 dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = DBNull.Value
             ElseIf ds.Tables("Аукционы").Columns(e.ColumnIndex).DataType.ToString = "System.Int32" Then
-                ds.Tables("Аукционы").Rows(e.RowIndex)(e.ColumnIndex) = 0
+                CType(dtGrid.Rows(e.RowIndex).DataBoundItem, DataRowView).Row(e.ColumnIndex) = 0
             ElseIf ds.Tables("Аукционы").Columns(e.ColumnIndex).DataType.ToString = "System.Decimal" Then
-                ds.Tables("Аукционы").Rows(e.RowIndex)(e.ColumnIndex) = 0.0
+                CType(dtGrid.Rows(e.RowIndex).DataBoundItem, DataRowView).Row(e.ColumnIndex) = 0.0
             ElseIf ds.Tables("Аукционы").Columns(e.ColumnIndex).DataType.ToString() = "System.String" Then
-                ds.Tables("Аукционы").Rows(e.RowIndex)(e.ColumnIndex) = ""
+                CType(dtGrid.Rows(e.RowIndex).DataBoundItem, DataRowView).Row(e.ColumnIndex) = ""
             Else
                 Exit Sub
             End If
@@ -366,6 +368,7 @@ Public Class frmАукционы
     End Sub
 
     Private Sub dtGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid.CellContentClick
+        If e.RowIndex = -1 Then Exit Sub
         Try
             ' Only the three buttons and the tick column react, and never on the new-row
             ' placeholder.
@@ -458,7 +461,7 @@ Public Class frmАукционы
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
         End Try
 
     End Sub
@@ -596,7 +599,7 @@ Public Class frmАукционы
                 Dim lstLts = (From r_ As DataGridViewRow In dtGrid.Rows
                               Let chs = r_.Cells(nameColumnCheck).Value
                               Where (chs IsNot Nothing AndAlso chs <> False) And r_.Cells("ПереченьЛотов").Value.ToString <> ""
-                              Select r_.Cells("ПереченьЛотов").Value.ToString.Split(","c)).ToList
+                              Select r_.Cells("ПереченьЛотов").Value.ToString.Replace(" ", "").Split(","c)).ToList
 
                 For rAuk = 0 To lstLts.Count - 1
 
@@ -653,7 +656,7 @@ Public Class frmАукционы
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
         End Try
     End Sub
 

@@ -201,14 +201,14 @@ Module m_Functions
                 ComboBox_.SelectedIndex = 0
             End With
             'Обновляем поле номера Год. 
-            DefView = Параметры.ds.Tables("Сп_ГодОтчёта").DefaultView
+            DefView = Параметры.ds.Tables("Сп_Год").DefaultView
             ComboBox_ = cmbox_Год
             With DefView
                 .RowFilter = ""
-                ComboBox_.DisplayMember = "ГодОтчёта"
-                ComboBox_.ValueMember = "ГодОтчёта"
+                ComboBox_.DisplayMember = "Год"
+                ComboBox_.ValueMember = "Год"
                 If codeYear <> "" Then
-                    .RowFilter = "ГодОтчёта='" & codeYear & "'"
+                    .RowFilter = "Год='" & codeYear & "'"
                 End If
 
                 ComboBox_.DataSource = DefView
@@ -600,11 +600,12 @@ Module m_Functions
                     cnnctn.Open()
                     Dim trntn As OleDbTransaction = cnnctn.BeginTransaction(IsolationLevel.ReadCommitted)
                     Dim cmd As New OleDbCommand
+                    Dim cnctn_Excel_Dict As OleDbConnection = Nothing
                     cmd.Connection = cnnctn
                     cmd.Transaction = trntn
                     Try
                         searchFiles = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + dlg.FileName + ";Extended Properties=""Excel 8.0;HDR=YES;"""
-                        Dim cnctn_Excel_Dict = New OleDbConnection(searchFiles)
+                        cnctn_Excel_Dict = New OleDbConnection(searchFiles)
                         cnctn_Excel_Dict.Open()
                         For Each itm As KeyValuePair(Of String, String) In dctListNamesDicts
                             valuesTable = "[" + itm.Value + "$]"
@@ -654,6 +655,8 @@ Module m_Functions
                         trntn.Rollback()
                         MsgBox(ex.Message)
                     Finally
+                        ' The workbook is released on failure too.
+                        If cnctn_Excel_Dict IsNot Nothing Then cnctn_Excel_Dict.Close()
                         cnnctn.Close()
                         cmd.Dispose()
                     End Try
@@ -852,14 +855,14 @@ Module m_Functions
                             {"Цена_начальная_лот", "СуммаЦена"},
                             {"Цена_аукциона_лот", "СуммаЦена"}}
                 For Each itm As KeyValuePair(Of String, String) In dctUpdCol
-                    rowsAffected = cmd.CommandText = "DELETE * FROM ВидыИспользованияВременная"
+                    cmd.CommandText = "DELETE * FROM ВидыИспользованияВременная"
                     cmd.ExecuteNonQuery()
-                    rowsAffected = cmd.CommandText = "INSERT INTO ВидыИспользованияВременная (Год, КодСубъектаРФ, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, КодВидИсп, Сумма ) " +
+                    cmd.CommandText = "INSERT INTO ВидыИспользованияВременная (Год, КодСубъектаРФ, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, КодВидИсп, Сумма ) " +
                            String.Format(strSql, itm.Value, itm.Key)
                     cmd.ExecuteNonQuery()
-                    rowsAffected = cmd.CommandText = String.Format("UPDATE ВидыИспользования INNER JOIN ВидыИспользованияВременная " +
+                    cmd.CommandText = String.Format("UPDATE ВидыИспользования INNER JOIN ВидыИспользованияВременная " +
                                 "ON (ВидыИспользованияВременная.КодВидИсп = ВидыИспользования.КодВидИсп) AND (ВидыИспользованияВременная.Лот_Номер = ВидыИспользования.Лот_Номер) AND (ВидыИспользованияВременная.КодЛесничества = ВидыИспользования.КодЛесничества) AND (ВидыИспользованияВременная.Аукцион_Номер = ВидыИспользования.Аукцион_Номер) AND (ВидыИспользованияВременная.Аукцион_Дата = ВидыИспользования.Аукцион_Дата) AND (ВидыИспользования.КодСубъектаРФ = ВидыИспользованияВременная.КодСубъектаРФ) AND (ВидыИспользования.Год = ВидыИспользованияВременная.Год) " +
-                                "ВидыИспользования.{0} = ВидыИспользованияВременная.Сумма", itm.Value)
+                                "SET ВидыИспользования.{0} = ВидыИспользованияВременная.Сумма", itm.Key)
                     cmd.ExecuteNonQuery()
                 Next
                 Dim strEd As String
@@ -1037,7 +1040,7 @@ Module m_Functions
             Dim lstFiles As List(Of String) = Directory.EnumerateFiles(Application.StartupPath + "\Загрузка") _
                                                .Select(Function(file) file) _
                                                 .Where(Function(file) file.ToString.EndsWith(".mdb") Or file.ToString.EndsWith(".dat")).ToList
-            ' Exit Sub still runs the Finally block, so the summary message box is shown.
+            ' Exit Sub still runs the Finally block, which shows strResult instead of the summary.
             If lstFiles.Count = 0 Then
                 strResult = "В папке Загрузка нет данных для импорта."
                 Exit Sub
@@ -1071,6 +1074,7 @@ Module m_Functions
                     If Not blnFlagSelectSub Then
                         flagCheckImp = True
                     End If
+                    blnFlagSelectSub = False
                 Else
                     WriterTXT(fileProtocol, "".PadLeft(90, "-"), True)
                     WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "ДАТА:", "".PadLeft(11, " "), Date.Now.ToString("yyyy.MM.dd HH:mm")), True)
@@ -1169,9 +1173,15 @@ Module m_Functions
                             cmd.Parameters.Clear()
                         Catch ex As Exception
                             MsgBox(ex.Message)
+                            strResult = ex.Message
                             If strResult.Length > 0 Then
                                 WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "Ошибка:", "".PadLeft(11, " "), strResult), True)
                             End If
+                            ' The file counts as an error, as in the forestry check above.
+                            lstbox_Files.Items(intCntFiles) = "(ошибка) " + lstbox_Files.Items(intCntFiles)
+                            strResult = ""
+                            flagCheckImp = True
+                            Continue For
                         End Try
                     End Using
                     System.Windows.Forms.Application.DoEvents()
@@ -1183,7 +1193,9 @@ Module m_Functions
         Catch ex As Exception
             MsgBox("Ошибка Импорт: " + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
         Finally
-            If flagCheckImp Then
+            If strResult <> "" Then
+                MsgBox(strResult, MsgBoxStyle.Exclamation, "Импорт")
+            ElseIf flagCheckImp Then
                 MsgBox("При импорте были ошибки, подробнее в ПротоколЗагрузки.", MsgBoxStyle.Information, "Импорт")
 
                 If File.Exists(fileProtocol) Then
@@ -1435,7 +1447,7 @@ Module m_Functions
                     ' Overwrites the previous report.
                     WriterTXT(file_ОшибокКонтроля, " ", False)
                     If dtTabl.Rows.Count > 0 Then
-                        WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") + "Дата проверки: " + Date.Now.ToShortTimeString _
+                        WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") + "Дата проверки: " + Date.Now.ToShortDateString _
                                   + "".PadLeft(12, " ") + "Всего ошибок: " + dtTabl.Rows.Count.ToString, True)
                         WriterTXT(file_ОшибокКонтроля, "", True)
                         Dim cmmnt As String = ""
@@ -1554,8 +1566,8 @@ Module m_Functions
                             cmd.CommandText = String.Format("SELECT * FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? " +
                                     "AND КодСубъектаРФ=? AND КодЛесничестваАук='00' AND Аукцион_Дата={0} AND Аукцион_Номер=?)  AS Tbl_Mn " +
                                     "INNER JOIN (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? " +
-                                    "AND КодЛесничестваАук=? AND Аукцион_Дата={0} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);",
-                                dateConvert(dtAuk))
+                                    "AND КодЛесничестваАук=? AND Аукцион_Дата={1} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);",
+                                dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells(4).Value.ToString))
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@Год", If(codeYear, ""))
                             cmd.Parameters.AddWithValue("@КодСубъектаРФ", If(codeSub, ""))
@@ -1563,7 +1575,7 @@ Module m_Functions
                             cmd.Parameters.AddWithValue("@Год2", If(codeYear, ""))
                             cmd.Parameters.AddWithValue("@КодСубъектаРФ2", If(codeSub, ""))
                             cmd.Parameters.AddWithValue("@КодЛесничестваАук", numLotWith)
-                            cmd.Parameters.AddWithValue("@Аукцион_Номер2", strMaxAuk)
+                            cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells(5).Value.ToString)
                             ' ExecuteScalar returns Nothing for an empty result, which compares
                             ' equal to 0 under late binding. So 0 here means no clash.
                             If cmd.ExecuteScalar = 0 Then ' проверка на то есть ли объединяемые лоты в большом аукционе чтобы не пересекаться
@@ -1580,15 +1592,15 @@ Module m_Functions
                                 If cmd.ExecuteScalar = 0 Then 'объединяемые лоты
                                     ' The forestry's lots are moved by rewriting КодЛесничестваАук
                                     ' to '00'. They keep their own КодЛесничества, so the forestry
-                                    ' stays visible per lot. Both the filter and the new values
-                                    ' use dtAuk and strMaxAuk, so the checked auctions are
-                                    ' expected to share the first one's date and number.
-                                    cmd.CommandText = String.Format("UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={0}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={0} AND Аукцион_Номер=?",
-                                    dateConvert(dtAuk))
+                                    ' stays visible per lot. The filter takes this auction's own
+                                    ' date and number, as the delete below does; the new values are
+                                    ' the joint auction's dtAuk and strMaxAuk.
+                                    cmd.CommandText = String.Format("UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={0}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={1} AND Аукцион_Номер=?",
+                                    dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells(4).Value.ToString))
                                     cmd.Parameters.Clear()
                                     cmd.Parameters.AddWithValue("@Аукцион_Номер", strMaxAuk)
                                     cmd.Parameters.AddWithValue("@КодЛесничестваАук", dtview.Rows(tm).Cells(2).Value.ToString)
-                                    cmd.Parameters.AddWithValue("@Аукцион_Номер2", strMaxAuk)
+                                    cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells(5).Value.ToString)
                                     cmd.ExecuteNonQuery()
                                     ' удаление аукциона
                                     cmd.CommandText = String.Format("DELETE FROM Аукционы WHERE КодЛесничества=? AND Аукцион_Дата={0} AND Аукцион_Номер=?",

@@ -136,33 +136,42 @@ Public Class AuctionTests
 
     <Fact>
     Public Sub MergeAuctions_WithTheSameLotNumber_IsRefused()
-        AuctionWithLots("01", 1, 3)
-        AuctionWithLots("02", 3)
+        AuctionWithLots("01", 1, 5)
+        AuctionWithLots("02", 3, 5)
         Run(Sub() TickAllAndMerge(OpenAuctions("00")))
         Assert.Contains(Shown, Function(m) m.StartsWith("В объединяемых аукционах есть лоты с одинаковыми номерами"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Аукционы WHERE КодЛесничества='00'"))
     End Sub
 
     <Fact>
-    Public Sub AuctionsList_ForestryFilterShowsThatForestrysAuctions()
+    Public Sub AuctionsList_ForestryFilterShowsThatForestrysAuctions_AlsoAfterADelete()
         AuctionWithLots("01", 1)
         AuctionWithLots("02", 1)
+        Exec("INSERT INTO Аукционы VALUES ('2026','29','02',#4/1/2026#,'14','')")
+        Lot("02", "14", "#4/1/2026#", 1, 10, 3, "03") : Use("02", "14", "#4/1/2026#", 1, "41000000", 10, 10, 250)
         Run(Sub()
                 Dim auk As frmАукционы = OpenAuctions("00")
                 auk.cmb_Лесничество.ComboBox.SelectedValue = "02"
+                Assert.Equal(2, auk.dtGrid.Rows.Count)
+                MouseClickCell(auk.dtGrid, "btnDelete", 0)
                 Assert.Equal(1, auk.dtGrid.Rows.Count)
                 Assert.Equal("02", auk.dtGrid.Rows(0).Cells("КодЛесничества").Value)
-            End Sub)
+            End Sub, DialogResult.Yes)
     End Sub
 
     <Fact>
-    Public Sub Cleanup_DropsLotsWithoutUseTypesAndAuctionsWithoutLots_AndSaysHowMany()
+    Public Sub Cleanup_DropsLotsWithoutUseTypesAndAuctionsWithoutLots_AndSaysHowMany_AndSumsGroupTotals()
         AuctionWithLots("01", 1)
+        Use("01", "12", "#3/5/2026#", 1, "06000000", 0, 5, 0)
+        Use("01", "12", "#3/5/2026#", 1, "06010000", 0, 30, 1)
+        Use("01", "12", "#3/5/2026#", 1, "06020000", 0, 20, 2)
         Exec("INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер) VALUES ('2026','29','01',#3/5/2026#,'12','01',2)")
         Exec("INSERT INTO Аукционы VALUES ('2026','29','01',#4/1/2026#,'14','')")
         Run(Sub() OpenAuctions())
         Assert.Contains("Из базы удалены лоты без видов использования (всего 1)." & vbCrLf & "Из базы удалены аукционы без лотов (всего 1).", Shown)
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Аукционы"))
         Assert.Equal("1", Scalar("SELECT ПереченьЛотов FROM Аукционы"))
+        Assert.Equal({50D, 3D}, {CDec(Scalar("SELECT УстЕжОбъём FROM ВидыИспользования WHERE КодВидИсп='06000000'")),
+                                 CDec(Scalar("SELECT Цена_аукциона_ед FROM ВидыИспользования WHERE КодВидИсп='06000000'"))})
     End Sub
 End Class

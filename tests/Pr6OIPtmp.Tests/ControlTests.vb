@@ -24,6 +24,7 @@ Public Class ControlTests
         Assert.Empty(Shown)
         Dim report As String() = IO.File.ReadAllLines(Параметры.file_ОшибокКонтроля.Replace("\", "/"), System.Text.Encoding.GetEncoding(1251))
         Assert.Equal({Параметры.file_ОшибокКонтроля.Replace("\", "/")}, Opened())
+        Assert.Contains("Дата проверки: " & Now.ToString("dd.MM.yyyy"), report(1))
         Assert.Contains("Всего ошибок: 7", report(1))
         Dim codes As String = String.Join(" ", report.Where(Function(l) l.StartsWith("            0")).Select(Function(l) l.Trim.Substring(0, 3)))
         Assert.Equal("001 002 003 004 006 007 008", codes)

@@ -94,7 +94,12 @@ Public Class ExchangeTests
     End Sub
 
     <Fact>
-    Public Sub Import_RefusesAnotherYearAndAFileThatIsNoDatabaseOfThisKind()
+    Public Sub Import_RefusesAnotherYearAndAFileThatIsNoDatabaseOfThisKind_AndSaysWhenThereIsNothing()
+        Run(Sub()
+                Settled()
+                Import()
+            End Sub)
+        Assert.Equal("В папке Загрузка нет данных для импорта.", Shown.Last)
         ExportFromForestry("01")
         Fresh()
         Dim form As frmИмпорт = Nothing
@@ -113,6 +118,43 @@ Public Class ExchangeTests
         Assert.Contains("Загружаемый файл содержит данные по другому году", protocol)
         Assert.Contains("Ошибка при проверке БД", protocol)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Аукционы"))
+    End Sub
+
+    <Fact>
+    Public Sub Import_ReportsAnErrorAfterAFileOfAnotherSubject_AndAFileThatFailsToLoad()
+        ExportFromForestry("01")
+        Dim other As String = Directory.GetFiles(Upload).Single
+        Exec("UPDATE [MS Access;DATABASE=" & other & "].[с_Вход] SET КодСубъектаРФ='35'")
+        Dim broken As String = Path.Combine(Upload, "текст.mdb")
+        File.WriteAllText(broken, "это не база")
+        If Directory.EnumerateFiles(Upload).First <> other Then
+            ' The folder lists текст.mdb first: the two files swap contents, so that the other subject's comes first.
+            Dim bytes As Byte() = File.ReadAllBytes(other)
+            File.Copy(broken, other, True)
+            File.WriteAllBytes(broken, bytes)
+        End If
+        Fresh()
+        Dim form As frmИмпорт = Nothing
+        Run(Sub()
+                Settled("00")
+                form = Import()
+            End Sub)
+        Assert.StartsWith("(ошибка) ", form.lstbox_Files.Items(1))
+        Assert.Equal("При импорте были ошибки, подробнее в ПротоколЗагрузки.", Shown.Last)
+        For Each f As String In Directory.GetFiles(Upload)
+            File.Delete(f)
+        Next
+        ExportFromForestry("02")
+        ' A file of a version whose lots have no repeat flag: its lots cannot be inserted.
+        Exec("ALTER TABLE [MS Access;DATABASE=" & Directory.GetFiles(Upload).Single & "].[Лоты] DROP COLUMN Повторно")
+        Fresh()
+        Run(Sub()
+                Settled("00")
+                form = Import()
+            End Sub)
+        Assert.StartsWith("(ошибка) ", form.lstbox_Files.Items(0))
+        Assert.Equal("При импорте были ошибки, подробнее в ПротоколЗагрузки.", Shown.Last)
+        Assert.Contains("Ошибка:", File.ReadAllText(Параметры.fileProtocol.Replace("\", "/"), System.Text.Encoding.GetEncoding(1251)))
     End Sub
 
     <Fact>

@@ -41,11 +41,16 @@ Public Class LotTests
 
     <Fact>
     Public Sub AddLot_SavesTheLotAndItsUseType_WithPerLotPricesDerived()
+        ' A use type of class 14 in the dictionary, a row that the save's area checks take apart.
+        Exec("INSERT INTO Сп_ВидИспользования VALUES ('Прочие', 'Прочие виды', 'Прочие', '07140000', '050', 'га', 1, 1, NULL, NULL, NULL, NULL)")
         Run(Sub()
                 Dim lots As frmЛоты = OpenLots()
                 lots.btn_AddLot.PerformClick()
                 Dim f As frmВводЛлот = Application.OpenForms.OfType(Of frmВводЛлот).Single
                 FillLot(f, "1")
+                ' A price typed into a row without volume, then taken back: the row stays unfilled.
+                SetCell(f, "06010000", "Цена_нач_ставка_ед", 5)
+                SetCell(f, "06010000", "Цена_нач_ставка_ед", 0)
                 Assert.Equal(10D, Cell(f, "41000000", "УстЕжОбъём"))
                 Assert.Equal(2500D, Cell(f, "41000000", "Цена_аукциона_лот"))
                 Application.DoEvents() ' the form paints, as it does before a user can press Save
@@ -93,7 +98,18 @@ Public Class LotTests
                 SetCell(f, "41000000", "Цена_аукциона_лот", 2000)
                 Assert.Equal(200D, CDec(Cell(f, "41000000", "Цена_нач_ставка_ед")))
                 Assert.Equal(250D, CDec(Cell(f, "41000000", "Цена_аукциона_ед")))
+                ' The lot's area turns the lot's total prices into per-unit ones; an area of 0 leaves them.
+                For Each area As String In {"8", "0"}
+                    f.txtbox_Sqrl.Focus()
+                    f.txtbox_Sqrl.Text = area
+                    f.txtbox_Z.Focus()
+                    Assert.Equal("200", f.txtbox_Price11.Text)
+                Next
+                ' No volume: the per-unit prices are cleared.
+                SetCell(f, "41000000", "Площадь_га", 0)
+                Assert.Equal(DBNull.Value, Cell(f, "41000000", "Цена_нач_ставка_ед"))
             End Sub)
+        Assert.Empty(Shown)
     End Sub
 
     <Fact>
@@ -110,6 +126,7 @@ Public Class LotTests
                         Sub(x As frmВводЛлот) x.txtbox_Sqrl.Text = "",
                         Sub(x As frmВводЛлот) x.txtbox_Z.Text = "1",
                         Sub(x As frmВводЛлот) SetCell(x, "41000000", "Цена_аукциона_ед", 150),
+                        Sub(x As frmВводЛлот) SetCell(x, "01000000", "Площадь_га", 5),
                         Sub(x As frmВводЛлот) x.txtbox_NumLot.Text = "1"}
                     f = NewLot(lots)
                     FillLot(f, "2")
@@ -126,7 +143,8 @@ Public Class LotTests
         Assert.Contains("Не введена общая площадь по лоту!", refused(2))
         Assert.Contains("Заявитель один, а особенность не 'заключён с единственным участником'!", refused(3))
         Assert.Contains("Цена по итогам аукциона меньше начальной цены предмета аукциона", refused(4))
-        Assert.Contains("Такой лот уже существует!", refused(5))
+        Assert.Contains("Общая площадь по лоту меньше, чем сумма площадей видов использования", refused(5))
+        Assert.Contains("Такой лот уже существует!", refused(6))
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM Лоты"))
     End Sub
 
@@ -138,6 +156,7 @@ Public Class LotTests
                     Dim f As frmВводЛлот = NewLot(lots)
                     FillLot(f, n, If(n = "2", "1", "3"), If(n = "2", "04", "03"))
                     If n = "2" Then
+                        f.txtbox_Sqrl.Text = "20"
                         SetCell(f, "41000000", "Цена_аукциона_ед", 200)
                         SetCell(f, "01000000", "Площадь_га", 10)
                         SetCell(f, "01000000", "УстЕжОбъём", 150)
@@ -151,17 +170,17 @@ Public Class LotTests
                 Assert.Equal(3, lots.dtGrid.Rows.Count)
                 ClickCell(lots.dtGrid, "btnEdit", 1)
                 Dim e As frmВводЛлот = Application.OpenForms.OfType(Of frmВводЛлот).Single(Function(x) x.Visible)
-                Assert.Equal({"2", "10", "1", "04", "ООО ""Северный лес""", "За единицу измерения", "1100"},
+                Assert.Equal({"2", "20", "1", "04", "ООО ""Северный лес""", "За единицу измерения", "550"},
                              {e.txtbox_NumLot.Text, e.txtbox_Sqrl.Text, e.txtbox_Z.Text, e.cmbox_WinnerMode.SelectedValue, e.cmbox_Org.Text, e.cmbox_Ed.SelectedItem, e.txtbox_Price13.Text})
                 Assert.True(e.Chbx_replay.Checked)
                 Application.DoEvents() ' the form paints; zeros are shown blank, the stored totals stay
                 Assert.Equal(200D, CDec(Cell(e, "41000000", "Цена_аукциона_ед")))
                 Assert.Equal({150D, 9000D}, {CDec(Cell(e, "01000000", "УстЕжОбъём")), CDec(Cell(e, "01000000", "Цена_аукциона_лот"))})
-                e.txtbox_Sqrl.Text = "12"
+                e.txtbox_Sqrl.Text = "22"
                 SetCell(e, "41000000", "Площадь_га", 12)
                 e.btnSave.PerformClick()
                 Assert.False(e.Visible)
-                Assert.Equal(12D, Scalar("SELECT Площадь_га FROM Лоты WHERE Лот_Номер=2"))
+                Assert.Equal(22D, Scalar("SELECT Площадь_га FROM Лоты WHERE Лот_Номер=2"))
                 Assert.Equal(2400D, Scalar("SELECT Цена_аукциона_лот FROM ВидыИспользования WHERE Лот_Номер=2 AND КодВидИсп='41000000'"))
                 Assert.Equal(9000D, Scalar("SELECT Цена_аукциона_лот FROM ВидыИспользования WHERE Лот_Номер=2 AND КодВидИсп='01000000'"))
                 MouseClickCell(lots.dtGrid, "btnDelete", 2)
@@ -172,6 +191,24 @@ Public Class LotTests
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Лоты WHERE Лот_Номер=3"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ВидыИспользования WHERE Лот_Номер=3"))
         Assert.Equal("1-2", Scalar("SELECT ПереченьЛотов FROM Аукционы"))
+    End Sub
+
+    <Fact>
+    Public Sub LotsList_ForestryFilterStaysAfterADelete()
+        Exec("INSERT INTO Аукционы VALUES ('2026','29','00',#3/5/2026#,'12','')")
+        For Each lt In {Tuple.Create("01", 1), Tuple.Create("01", 2), Tuple.Create("02", 3)}
+            Lot(lt.Item1, "12", "#3/5/2026#", lt.Item2, 10, 3, "03") : Use(lt.Item1, "12", "#3/5/2026#", lt.Item2, "41000000", 10, 10, 250)
+        Next
+        Exec("UPDATE Лоты SET КодЛесничестваАук='00'")
+        Run(Sub()
+                Settled("00").btn_Договоры.PerformClick()
+                ClickCell(GlobalVariables.frmAuk_.dtGrid, "btnAdd", 0)
+                Dim lots As frmЛоты = Application.OpenForms.OfType(Of frmЛоты).Single
+                lots.cmb_Лесничество.ComboBox.SelectedValue = "01"
+                Assert.Equal(2, lots.dtGrid.Rows.Count)
+                MouseClickCell(lots.dtGrid, "btnDelete", 0)
+                Assert.Equal({"01"}, lots.dtGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("КодЛесничества").Value))
+            End Sub, DialogResult.Yes)
     End Sub
 
     <Fact>

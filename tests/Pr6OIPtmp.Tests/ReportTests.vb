@@ -54,11 +54,14 @@ Public Class ReportTests
         Data()
         Exec("INSERT INTO Аукционы VALUES ('2026','29','02',#6/1/2026#,'3','')")
         Lot("02", "3", "#6/1/2026#", 1, 5, 3, "03") : Use("02", "3", "#6/1/2026#", 1, "41000000", 5, 5, 300)
+        ' A lot below its auction's highest price is not written, and no row is left for it.
+        Lot("02", "3", "#6/1/2026#", 2, 5, 3, "03") : Use("02", "3", "#6/1/2026#", 2, "41000000", 5, 5, 100)
         Run(Sub() Settled("00").btn_ВыходныеДокументы.PerformClick())
         Dim sh As ISheet = Sheet(IO.Path.Combine(Folder, "13-ОИП_Таблица_1_1_2026_29_00.xlsx"), "13-ОИП_таблица 1")
         Assert.Equal("Архангельская область", sh.GetRow(9).GetCell(0).StringCellValue)
         Assert.Equal("3|01.06.2026||3|1", Values(sh, 21, 1, 5))
         Assert.Equal("Рекреационная деятельность|5|5|га|300|300|300", Values(sh, 22, 8, 14))
+        Assert.Equal(22, sh.LastRowNum + 1)
         Dim template As String = "Шаблоны/13-ОИП_таблица_1_шаблон.xlsx"
         IO.File.Move(template, template & ".bak")
         Try
@@ -71,10 +74,13 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Summary6OIP_PutsTheContractsIntoTheRowsOfTheirCodes_AndTheTotals()
+    Public Sub Summary6OIP_PutsTheContractsIntoTheRowsOfTheirCodes_AndTheTotals_OfTheForestryOrTheSubject()
         Exec("INSERT INTO Договоры VALUES ('29','01','Д-1',#2/1/2026#,'1',100,'a'), ('29','01','Д-2',#2/2/2026#,'1',60,'b'), ('29','01','Д-3',#2/3/2026#,'2',7,'c')")
         Exec("INSERT INTO ОбъемыЗаготовкиДревесины VALUES ('29','01','Д-1',#2/1/2026#,'01000',80,500,450)")
         Exec("INSERT INTO ОбъемыЗаготовкиНеДревесины VALUES ('29','01','Д-2',#2/2/2026#,'04000',50,40,1000,900,3)")
+        ' Contracts of another forestry and of another subject stay out of forestry 01's summary.
+        Exec("INSERT INTO Договоры VALUES ('29','02','Д-4',#2/4/2026#,'1',40,'d'), ('35','01','Д-5',#2/5/2026#,'1',5,'e')")
+        Exec("INSERT INTO ОбъемыЗаготовкиДревесины VALUES ('29','02','Д-4',#2/4/2026#,'01000',20,100,90), ('35','01','Д-5',#2/5/2026#,'01000',1,1,1)")
         Run(Sub()
                 Settled()
                 L_Аналитика.L_6_ОИП_Свод()
@@ -87,6 +93,14 @@ Public Class ReportTests
         Assert.Equal("40|1|50|40|1000|900|3", Values(lease, 16, 3, 9))
         Assert.Equal("Всего|||2|160||||3", Values(lease, 55, 1, 9))
         Assert.Equal("Всего|||1|7||||", Values(Sheet(file, "ПБП"), 47, 1, 9))
+        Run(Sub()
+                Exec("UPDATE с_Вход SET КодЛесничества='00'")
+                m_Functions.m_взятьВходНастройки()
+                L_Аналитика.L_6_ОИП_Свод()
+            End Sub)
+        lease = Sheet(IO.Path.Combine(Folder, "Форма 6-ОИП_Свод_Архангельская область_29.xlsx"), "Аренда")
+        Assert.Equal("Заготовка древесины||10|2|140|100|600|540|х", Values(lease, 13, 1, 9))
+        Assert.Equal("Всего|||3|200||||3", Values(lease, 55, 1, 9))
     End Sub
 
     <Fact>
