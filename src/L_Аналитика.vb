@@ -9,11 +9,10 @@ Module L_Аналитика
                 myConn.Open()
                 '-------------------------------------------------------------------------------------------------------
                 Dim strCurPath As String = IO.Directory.GetCurrentDirectory
-                Dim strExelFileName As String
                 Dim strDateFileName As String
-                Dim strExelFileSave As String = ""
+                Dim strExcelFileSave As String = ""
                 Dim strOrgName As String = ""
-                Dim strExelFileOpen As String
+                Dim strExcelFileOpen As String
                 Dim myXL As Object
                 Dim j, l1, l2, l3, l4 As Integer
                 ' Joins each lot to the highest Цена_аукциона_ед of its auction, as the lot query below
@@ -21,8 +20,8 @@ Module L_Аналитика
                 Dim strМахЦенаЛоты As String = " INNER JOIN (SELECT Год, КодСубъектаРФ, Аукцион_Номер, КодЛесничестваАук, MAX(Цена_аукциона_ед) AS Мах_Цена_аукциона_ед FROM Лоты GROUP BY Год, КодСубъектаРФ, Аукцион_Номер, КодЛесничестваАук) AS АУ " &
                     "ON (Лоты.Год = АУ.Год AND Лоты.КодСубъектаРФ = АУ.КодСубъектаРФ AND Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Лоты.КодЛесничестваАук = АУ.КодЛесничестваАук AND Лоты.Цена_аукциона_ед = АУ.Мах_Цена_аукциона_ед) "
 
-                strExelFileOpen = strCurPath & "\Шаблоны\13-ОИП_таблица_1_шаблон.xlsx"
-                If Dir(strExelFileOpen) = "" Then
+                strExcelFileOpen = strCurPath & "\Шаблоны\13-ОИП_таблица_1_шаблон.xlsx"
+                If Dir(strExcelFileOpen) = "" Then
                     MsgBox("В текущей директории не найден файл шаблона 13-ОИП_таблица_1_шаблон.xlsx")
                     myConn.Close()
                     Exit Sub
@@ -32,17 +31,17 @@ Module L_Аналитика
                 ' The dated folder name uses year_month_day without zero padding, so month 3 gives
                 ' "_3_".
                 strDateFileName = strCurPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.Day(Now)
-                strExelFileSave = strDateFileName & "\13-ОИП_Таблица_1_" & codePeriod & "_" & codeYear & "_" & codeSub & "_" & codeLes & ".xlsx"
+                strExcelFileSave = strDateFileName & "\13-ОИП_Таблица_1_" & codePeriod & "_" & codeYear & "_" & codeSub & "_" & codeLes & ".xlsx"
                 ' An older file with the same name is deleted first, because SaveAs onto an
                 ' existing path makes Excel ask about overwriting.
-                If Dir(strExelFileSave) <> "" Then Kill(strExelFileSave)
+                If Dir(strExcelFileSave) <> "" Then Kill(strExcelFileSave)
                 '-----------------------------------
                 L_Выполнение_ПБ.Show()
                 L_Выполнение_ПБ.LabelFile.Text = "Заполнение отчёта... "
                 L_Выполнение_ПБ.Refresh()
 
                 myXL = CreateObject("Excel.Application")
-                myXL.Workbooks.Open(filename:=strExelFileOpen)
+                myXL.Workbooks.Open(filename:=strExcelFileOpen)
 
                 myWB = myXL.ActiveWorkbook
                 ' This is the first data row of the template. Row insertion at A15 and writing
@@ -289,7 +288,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 myWS.cells(1, 1).select()
                 ' SaveAs comes before Close, and Close discards changes, so this code leaves the
                 ' template file on disk unchanged.
-                myXL.ActiveWorkbook.SaveAs(filename:=strExelFileSave)
+                myXL.ActiveWorkbook.SaveAs(filename:=strExcelFileSave)
                 myXL.ActiveWorkbook.Close(SaveChanges:=False)
                 myWS = Nothing : myWB = Nothing
                 ' Quit ends the Excel instance started by CreateObject. Without it the process
@@ -299,7 +298,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
 
                 myConn.Close()
                 L_Выполнение_ПБ.Close()
-                MsgBox("Файл сохранён " & strExelFileSave)
+                MsgBox("Файл сохранён " & strExcelFileSave)
 
             Catch ex As Exception
                 ' Error 55 is the Visual Basic "file already open" error. It is taken here to mean
@@ -308,7 +307,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                     MsgBox("Файл отчёта был открыт ранее. Закройте файл и повторите операцию.")
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
                 myConn.Close()
                 L_Выполнение_ПБ.Close()
@@ -523,7 +522,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                     MsgBox("Файл с именем Отчёт_по_договору.xlsx открыт. Закройте файл и повторите операцию.")
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
                 myConn.Close()
                 L_Выполнение_ПБ.Close()
@@ -565,7 +564,7 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
     Public Sub L_СозданиеПапки_ПодПапки()
         IO.Directory.CreateDirectory(IO.Directory.GetCurrentDirectory & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.Day(Now))
     End Sub
-    Public Sub KillKillEXCEL()
+    Public Sub KillEXCEL()
         For Each p As Diagnostics.Process In Diagnostics.Process.GetProcessesByName("EXCEL")
             p.Kill()
         Next

@@ -18,7 +18,6 @@ Public Class frmАукционы
     End Property
 
 
-    Private bsCountry As BindingSource
     ''' <summary>
     ''' Переменая для DataGrid
     ''' </summary>
@@ -27,7 +26,7 @@ Public Class frmАукционы
     ''' <summary>
     ''' The main form stays hidden while this form is open. Every exit path shows it again.
     ''' </summary>
-    Private Sub frmContracts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmАукционы_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         frmГлавная.Visible = False
         Cursor = Cursors.WaitCursor
         Try
@@ -62,7 +61,7 @@ Public Class frmАукционы
     ''' The global reference is cleared and the shared table dropped, so the next opening loads
     ''' fresh data.
     ''' </summary>
-    Private Sub frmContracts_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmАукционы_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         GlobalVariables.frmAuk_ = Nothing
         frmГлавная.Show()
         If ds.Tables.Contains("Аукционы") Then
@@ -72,7 +71,7 @@ Public Class frmАукционы
 
     Public Function m_ДаннВТаблицу() As Boolean
         Dim dict As New Dictionary(Of String, Integer)
-        Dim lst_Notboun_Columns As New List(Of String)({"Год", "КодСубъектаРФ", "КодЛесничества"})
+        Dim lst_Hidden_Columns As New List(Of String)({"Год", "КодСубъектаРФ", "КодЛесничества"})
 
         ' Headers are assigned by position. The first seven match the query's columns and the
         ' three blanks match the button columns added later. The list has exactly ten entries, so
@@ -150,23 +149,23 @@ Public Class frmАукционы
                 .Columns("Аукцион_Номер").Width = 90
                 .Columns("ПереченьЛотов").Width = 250
 
-                Dim pBtnIzv As New DataGridViewButtonColumn()
+                Dim buttonColumn As New DataGridViewButtonColumn()
                 For Each btn As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {
                                                                               {"Лоты", "btnAdd"},
                                                                               {"Правка", "btnEdit"},
                                                                               {"X", "btnDelete"}}
 
-                    pBtnIzv = New DataGridViewButtonColumn() With {.Text = btn.Key, .Name = btn.Value, .HeaderText = "", .UseColumnTextForButtonValue = True}
-                    .Columns.Add(pBtnIzv)
-                    If pBtnIzv.Name = "btnDelete" Then pBtnIzv.Width = 30
-                    pBtnIzv.UseColumnTextForButtonValue = True
+                    buttonColumn = New DataGridViewButtonColumn() With {.Text = btn.Key, .Name = btn.Value, .HeaderText = "", .UseColumnTextForButtonValue = True}
+                    .Columns.Add(buttonColumn)
+                    If buttonColumn.Name = "btnDelete" Then buttonColumn.Width = 30
+                    buttonColumn.UseColumnTextForButtonValue = True
                 Next
 
 
                 For i = 0 To .ColumnCount - 1
                     'для всех
                     'скрываем столбцы с кодами
-                    If lst_Notboun_Columns.Contains(.Columns(i).Name) Then
+                    If lst_Hidden_Columns.Contains(.Columns(i).Name) Then
                         .Columns(i).Visible = False
                     End If
                     ' The checkbox column is added only after this loop, so it does not need a
@@ -211,7 +210,7 @@ Public Class frmАукционы
         Cursor.Current = Cursors.WaitCursor
     End Sub
 
-    Private Sub frmContracts_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmАукционы_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Cursor = Cursors.WaitCursor
         Try
 
@@ -506,7 +505,7 @@ Public Class frmАукционы
 
     End Sub
 
-    Private Sub ToolStripComboBoxLes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Лесничество.SelectedIndexChanged
+    Private Sub cmb_Лесничество_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Лесничество.SelectedIndexChanged
         m_Фильтры(0)
 
     End Sub
@@ -540,12 +539,12 @@ Public Class frmАукционы
 
         If Me.dtGrid.Rows.Count > 0 Then
             If dtGrid.SelectedRows.Count > 0 Then
-                Dim frmAuk = New frmЛоты()
-                frmAuk.aukDate = dtGrid.Rows(e.RowIndex).Cells("Аукцион_Дата").Value.ToString
-                frmAuk.aukNum = dtGrid.Rows(e.RowIndex).Cells("Аукцион_Номер").Value.ToString
-                frmAuk.aukLes = dtGrid.Rows(e.RowIndex).Cells("КодЛесничества").Value.ToString
-                frmAuk.parent_ = Me
-                frmAuk.Show()
+                Dim frmLot = New frmЛоты()
+                frmLot.aukDate = dtGrid.Rows(e.RowIndex).Cells("Аукцион_Дата").Value.ToString
+                frmLot.aukNum = dtGrid.Rows(e.RowIndex).Cells("Аукцион_Номер").Value.ToString
+                frmLot.aukLes = dtGrid.Rows(e.RowIndex).Cells("КодЛесничества").Value.ToString
+                frmLot.parent_ = Me
+                frmLot.Show()
                 Me.Hide()
             End If
         End If
@@ -580,7 +579,7 @@ Public Class frmАукционы
         End If
     End Sub
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles tlbtn_UnionAuk.Click
+    Private Sub tlbtn_UnionAuk_Click(sender As Object, e As EventArgs) Handles tlbtn_UnionAuk.Click
         Try
             'аукцион по которому объединили
             Dim psgAukDate As String = ""

@@ -20,7 +20,7 @@ Public Class frmВводАукцион
     End Property
 
     'Событие ЗАГРУЗКА ФОРМЫ'
-    Private Sub frmAddAuktion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmВводАукцион_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = Параметры.appProject & Параметры.Version & " - " & _
             IIf(mode_ = "new", "Ввод аукциона", "Редактирование аукциона")
 

@@ -3,7 +3,7 @@ Partial Public Class frmВводЛлот
     Inherits System.Windows.Forms.Form
 
 #Region "Form"
-    Private Sub frm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmВводЛлот_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             Me.WindowState = FormWindowState.Maximized
@@ -32,9 +32,9 @@ Partial Public Class frmВводЛлот
                 End If
                 Dim strSelecteded = " FROM Лоты as Lt WHERE Год='{0}' AND КодСубъектаРФ='{1}' AND КодЛесничестваАук='{2}' AND КодЛесничества='{3}' AND Аукцион_Дата={4} AND Аукцион_Номер='{5}' AND Лот_Номер={6}"
                 strQueryView = String.Format(strSelecteded, Параметры.codeYear, Параметры.codeSub, aukLes, cdLes_, m_Functions.dateConvert(aukDate), aukNum, lotNum)
-                cdlotOs = m_Functions.ВзятьОсобенности(strQueryView, "КодОсобенностей")
-                txtbox_Z.Text = Val(m_Functions.ВзятьОсобенности(strQueryView, "КолЗаявителей"))
-                Chbx_replay.Checked = m_Functions.ВзятьОсобенности(strQueryView, "Повторно")
+                cdlotOs = m_Functions.ВзятьПолеЛота(strQueryView, "КодОсобенностей")
+                txtbox_Z.Text = Val(m_Functions.ВзятьПолеЛота(strQueryView, "КолЗаявителей"))
+                Chbx_replay.Checked = m_Functions.ВзятьПолеЛота(strQueryView, "Повторно")
                 cmbox_Лесничество.SelectedIndex = indexLes
                 cmbox_Org.SelectedIndex = cmbox_Org.FindString(lotOrg)
                 txtbox_Sqrl.Text = Sqrl_

@@ -190,7 +190,7 @@ Public Class frmГлавная
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "Ошибки")
         End Try
     End Sub
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_OpenFolderDocuments.Click
+    Private Sub btn_OpenFolderDocuments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_OpenFolderDocuments.Click
         Dim str As String = m_OpenFolder(sender.Tag)
         If str <> "" Then
             MsgBox(str, MsgBoxStyle.Exclamation, "Ошибки")

@@ -159,18 +159,18 @@ Module m_Functions
             DefView = Параметры.ds.Tables("Словарь_Лесничеств").Copy.DefaultView
             ComboBox_ = cmbox_Лесничество
             'делаем фильтр по строке (по определённом полю, например КодСубЛесн)
-            Dim sImhx As String = "КодСубъектаРФ='" & IIf(codeSub <> "", codeSub, cmbox_СубъектРФ.SelectedItem(0)) & "'"
+            Dim sFilter As String = "КодСубъектаРФ='" & IIf(codeSub <> "", codeSub, cmbox_СубъектРФ.SelectedItem(0)) & "'"
 
             If codeLes <> "" And codeLes <> "00" Then
-                sImhx = sImhx & " AND " & name_Les & "='" & codeLes & "'"
+                sFilter = sFilter & " AND " & name_Les & "='" & codeLes & "'"
             Else
             End If
             ' Without a particular forestry, the filter also lets through the '00' rows, i.e. the
             ' " (Все)" entry.
             If codeLes = "00" Or codeLes = "" Then
-                sImhx = sImhx & " OR " & name_ & "='00'"
+                sFilter = sFilter & " OR " & name_ & "='00'"
             End If
-            DefView.RowFilter = sImhx
+            DefView.RowFilter = sFilter
             DefView.Sort = "НаименованиеЛесничества"
             With ComboBox_
                 .DataSource = DefView
@@ -345,7 +345,7 @@ Module m_Functions
     ''' "SELECT Lt." plus name plus strQuery. Returns the value from the last row read, or "" when
     ''' there are no rows.
     ''' </summary>
-    Public Function ВзятьОсобенности(strQuery As String, name As String)
+    Public Function ВзятьПолеЛота(strQuery As String, name As String)
         Dim sResult
         Using cnBD_ As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
             cnBD_.Open()
@@ -354,15 +354,15 @@ Module m_Functions
             cmd.CommandText = "SELECT  Lt." & name & _
                                                     strQuery
             sResult = ""
-            Dim dr5 As OleDbDataReader = cmd.ExecuteReader
-            If dr5.HasRows Then
-                Do While dr5.Read
-                    sResult = dr5(0)
+            Dim dr As OleDbDataReader = cmd.ExecuteReader
+            If dr.HasRows Then
+                Do While dr.Read
+                    sResult = dr(0)
                 Loop
             End If
             cnBD_.Close()
         End Using
-        ВзятьОсобенности = sResult
+        ВзятьПолеЛота = sResult
     End Function
     Public Sub ИзменитьПериодИлиГод(name As String, value As String)
         Using cnBD_ As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
@@ -575,7 +575,7 @@ Module m_Functions
     ''' </summary>
     Public Sub m_ОбновитьСловари()
         'Процедура обновления словарей из файла Excel.
-        Dim searchFiles As String
+        Dim strConnExcel As String
         ' The Integer keys become the strings "2" and "1", and GetColumns turns them back into
         ' numbers.
         Dim dctListNamesDicts As New Dictionary(Of String, String) From {{2, "Словарь_СубъектовРФ"}, {1, "Словарь_Лесничеств"}}
@@ -604,8 +604,8 @@ Module m_Functions
                     cmd.Connection = cnnctn
                     cmd.Transaction = trntn
                     Try
-                        searchFiles = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + dlg.FileName + ";Extended Properties=""Excel 8.0;HDR=YES;"""
-                        cnctn_Excel_Dict = New OleDbConnection(searchFiles)
+                        strConnExcel = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + dlg.FileName + ";Extended Properties=""Excel 8.0;HDR=YES;"""
+                        cnctn_Excel_Dict = New OleDbConnection(strConnExcel)
                         cnctn_Excel_Dict.Open()
                         For Each itm As KeyValuePair(Of String, String) In dctListNamesDicts
                             valuesTable = "[" + itm.Value + "$]"
@@ -747,17 +747,17 @@ Module m_Functions
             'Обновляем поле коды лесничеств. Сперва  обновляется лесничество по коду субъекта,  а затем для выбора из этого списка согласно коду лесничества
             Dim ComboBox_ As ComboBox = cmb.ComboBox
             'делаем фильтр по строке (по определённом полю, например КодСубЛесн)
-            Dim sImhx = "КодСубъектаРФ='" & codeSub & "'"
+            Dim sFilter = "КодСубъектаРФ='" & codeSub & "'"
 
             If codeLes <> "" And codeLes <> "00" Then
-                sImhx = sImhx & " AND КодЛесничества='" & codeLes & "'"
+                sFilter = sFilter & " AND КодЛесничества='" & codeLes & "'"
             Else
 
             End If
             If codeLes = "00" Or codeLes = "" Then
-                sImhx = sImhx & " OR КодСубъектаРФ='00' OR КодСубъектаРФ='99'"
+                sFilter = sFilter & " OR КодСубъектаРФ='00' OR КодСубъектаРФ='99'"
             End If
-            DefView.RowFilter = sImhx
+            DefView.RowFilter = sFilter
             DefView.Sort = "НаименованиеЛесничества"
             With ComboBox_
                 .DataSource = DefView
@@ -1021,14 +1021,14 @@ Module m_Functions
         Dim blnFlagSelectSub = False
         Dim strResult As String = ""
         Dim intCntRows As Integer = 0
-        Dim intCntRooms As Integer = 0
-        Dim intCntAllRooms As Integer = 0
+        Dim intCntTables As Integer = 0
+        Dim intCntAllTables As Integer = 0
         Dim intCntFiles As Integer
         Dim listTableImp As New List(Of String) From {"Аукционы", "Лоты", "ВидыИспользования"}
         Dim strCmdText As String
 
-        Dim substring_1 As String = ""
-        Dim Str As String = ""
+        Dim cdLesImp As String = ""
+        Dim versionImp As String = ""
         'REM ------------------------------------------------------------- '
         'REM ПОДОГОТОВКА К ИМПОРТУ ИНФОРМАЦИИ ИЗ ФАЙЛОВ В СТРУКТУРУ ОБЪЕКТА '
         'REM ------------------------------------------------------------- '
@@ -1052,14 +1052,14 @@ Module m_Functions
             For Each itm As String In lstFiles
                 intCntFiles += 1
                 intCntRows = 0
-                intCntRooms = 0
+                intCntTables = 0
                 frmImp.ProgressBar2.Value = 0
                 If Параметры.strBD = itm Then
                     strResult = "Вы пытаетесь загрузить базу из самой в себя"
                     Exit Sub
                 End If
                 'Проверка, является ли выбранный файл БД 13-ОИП
-                strResult = ПроверкаНа13ОИП(itm, codeSub, substring_1, Str, blnFlagSelectSub)
+                strResult = ПроверкаНа13ОИП(itm, codeSub, cdLesImp, versionImp, blnFlagSelectSub)
                 If strResult.Length > 0 Then
                     If Not strResult.Contains("другому субъекту") Then
                         lstbox_Files.Items(intCntFiles) = "(ошибка) " + lstbox_Files.Items(intCntFiles) ' выводим статус ошибка для выбранных
@@ -1080,7 +1080,7 @@ Module m_Functions
                     WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "ДАТА:", "".PadLeft(11, " "), Date.Now.ToString("yyyy.MM.dd HH:mm")), True)
                     WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "ДЕЙСТВИЕ:", "".PadLeft(7, " "), "Импорт информации из 13 ОИП раздел 1"), True)
                     WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "ФАЙЛ:", "".PadLeft(11, " "), itm), True)
-                    intCntAllRooms = listTableImp.Count + 1
+                    intCntAllTables = listTableImp.Count + 1
                     Using cnnctn As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
                         Dim strMassLes As String
                         Try
@@ -1093,7 +1093,7 @@ Module m_Functions
                             frmImp.ProgressBar2.Value += 1
                             ' The file's forestry, read from its с_Вход, must equal the selected
                             ' one unless either side is '00', the subject level.
-                            If substring_1 <> "00" And codeLesn_temp <> "00" And codeLesn_temp <> substring_1 Then
+                            If cdLesImp <> "00" And codeLesn_temp <> "00" And codeLesn_temp <> cdLesImp Then
                                 lstbox_Files.Items(intCntFiles) = "(ошибка) " + lstbox_Files.Items(intCntFiles)
                                 WriterTXT(fileProtocol, "".PadLeft(90, "-"), True)
                                 WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "ДАТА:", "".PadLeft(11, " "), Date.Now.ToString("yyyy.MM.dd HH:mm")), True)
@@ -1107,7 +1107,7 @@ Module m_Functions
                             ' At subject level the file's own forestry decides what is replaced.
                             ' If that is also '00', whole tables are replaced.
                             If codeLesn_temp = "00" Then
-                                strMassLes = substring_1
+                                strMassLes = cdLesImp
                             Else
                                 strMassLes = codeLesn_temp
                             End If
@@ -1156,7 +1156,7 @@ Module m_Functions
                                 cmd.Parameters.Clear()
                                 Console.WriteLine("        ins: " & rowsAffected)
                                 WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "Импортировано:", "".PadLeft(11, " "), rowsAffected & " строк в таблицу " & listTableImp(index)), True)
-                                intCntRooms += 1
+                                intCntTables += 1
                                 Application.DoEvents()
 
                                 Thread.Sleep(300)
@@ -1339,10 +1339,10 @@ Module m_Functions
     End Sub
     ''' <summary>
     ''' Rebuilds с_Контроль with the input checks, writes a report to file_ОшибокКонтроля and opens
-    ''' it. msqShow controls only the message boxes for "no auctions" and "no errors". Returns "" or
+    ''' it. msgShow controls only the message boxes for "no auctions" and "no errors". Returns "" or
     ''' an error text.
     ''' </summary>
-    Public Function m_ЗаполнитьКонтроль(Optional msqShow As Boolean = True) As String
+    Public Function m_ЗаполнитьКонтроль(Optional msgShow As Boolean = True) As String
         ' Процедура "входного контроля"
         Dim strIst As String = "INSERT INTO с_Контроль (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодОшибки, Комментарий) "
         ' The first entry clears the table. Every other entry is a SELECT that gets strIst in
@@ -1421,7 +1421,7 @@ Module m_Functions
                 ' Returning here comes before the DELETE, so с_Контроль keeps the rows of the
                 ' previous run.
                 If cmd.ExecuteScalar = 0 Then
-                    If msqShow Then
+                    If msgShow Then
                         MsgBox("В базе нет аукционов для контроля", MsgBoxStyle.Information, "Контроль")
                     End If
                     Return ""
@@ -1490,7 +1490,7 @@ Module m_Functions
                         Return "Файл Ошибки.txt почему-то не существует!"
                     End If
                 Else
-                    If msqShow Then
+                    If msgShow Then
                         MsgBox("Нет ошибок.", MsgBoxStyle.Information, "Контроль")
                     End If
                 End If
@@ -1514,7 +1514,7 @@ Module m_Functions
         Dim strSetAuk As String = ""
         Dim strMaxAuk As String = ""
         Dim dtAuk As Date
-        Dim numLotWith = ""
+        Dim aukLes = ""
         Dim rowMax As Integer = 0
         Dim strLotHaveAuk As String = ""
 
@@ -1558,7 +1558,7 @@ Module m_Functions
                         End If
 
                         For Each tm In lst
-                            numLotWith = dtview.Rows(tm).Cells(2).Value.ToString
+                            aukLes = dtview.Rows(tm).Cells(2).Value.ToString
                             ' Looks for lot numbers that sit both in the joint auction and in this
                             ' forestry's auction. The seven parameters are positional and follow
                             ' the ? order: year, subject and number for the joint side, then year,
@@ -1574,7 +1574,7 @@ Module m_Functions
                             cmd.Parameters.AddWithValue("@Аукцион_Номер", strMaxAuk)
                             cmd.Parameters.AddWithValue("@Год2", If(codeYear, ""))
                             cmd.Parameters.AddWithValue("@КодСубъектаРФ2", If(codeSub, ""))
-                            cmd.Parameters.AddWithValue("@КодЛесничестваАук", numLotWith)
+                            cmd.Parameters.AddWithValue("@КодЛесничестваАук", aukLes)
                             cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells(5).Value.ToString)
                             ' ExecuteScalar returns Nothing for an empty result, which compares
                             ' equal to 0 under late binding. So 0 here means no clash.
