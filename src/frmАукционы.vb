@@ -564,15 +564,13 @@ Public Class frmАукционы
 
     Private Sub dtGrid_CellMouseEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid.CellMouseEnter
         If e.RowIndex >= 0 Then
-            ' Indexes 7, 8 and 9 are the three button columns that follow the seven query columns.
-            ' They shift if the query's column count changes.
-            If e.ColumnIndex = 7 Then
+            If e.ColumnIndex = dtGrid.Columns("btnAdd").Index Then
                 dtGrid.ShowCellToolTips = True
                 dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = "Переход на форму Лоты"
-            ElseIf e.ColumnIndex = 8 Then
+            ElseIf e.ColumnIndex = dtGrid.Columns("btnEdit").Index Then
                 dtGrid.ShowCellToolTips = True
                 dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = "Редактирование"
-            ElseIf e.ColumnIndex = 9 Then
+            ElseIf e.ColumnIndex = dtGrid.Columns("btnDelete").Index Then
                 dtGrid.ShowCellToolTips = True
                 dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = "Удалить"
             End If

@@ -378,10 +378,10 @@ Public Class frmЛоты
 
     Private Sub dtGrid_CellMouseEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid.CellMouseEnter
         If Not e.RowIndex >= 0 Then Exit Sub
-        If e.ColumnIndex = 18 Then
+        If e.ColumnIndex = dtGrid.Columns("btnEdit").Index Then
             Me.dtGrid.ShowCellToolTips = True
             dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = "Редактирование"
-        ElseIf e.ColumnIndex = 19 Then
+        ElseIf e.ColumnIndex = dtGrid.Columns("btnDelete").Index Then
             Me.dtGrid.ShowCellToolTips = True
             dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = "Удалить"
         End If

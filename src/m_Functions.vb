@@ -94,10 +94,10 @@ Module m_Functions
             End Using
             Return True
         Catch ex As MyException
-            MsgBox("Ошибка при заполнении словарей: " + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
+            MsgBox("Ошибка при заполнении словарей: " + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
             Return False
         Catch ex As Exception
-            MsgBox("Ошибка при заполнении словарей: " + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
+            MsgBox("Ошибка при заполнении словарей: " + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
             Return False
         End Try
 
@@ -288,7 +288,7 @@ Module m_Functions
             codeLes = ""
             codeYear = ""
             codePeriod = ""
-            MsgBox("Выполнено." + Chr(13) + Chr(10) + Chr(13) + Chr(10) + "Программа готова к настройке организации и периода." + Chr(13) + Chr(10) + " БД пуста.", MsgBoxStyle.Information, "Настройка огранизации")
+            MsgBox("Выполнено." + vbCrLf + vbCrLf + "Программа готова к настройке организации и периода." + vbCrLf + " БД пуста.", MsgBoxStyle.Information, "Настройка огранизации")
             Return True
         Catch ex As Exception
             MsgBox("Ошибка при попытке очистить БД", MsgBoxStyle.Exclamation, "Oшибка")
@@ -523,10 +523,10 @@ Module m_Functions
             Return True
         Catch ex As MyException
 
-            MsgBox("Ошибка при очистке договоров с пустым Id_LP: " + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
+            MsgBox("Ошибка при очистке договоров с пустым Id_LP: " + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
             Return False
         Catch ex As Exception
-            MsgBox("Ошибка при очистке договоров с пустым Id_LP: " + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
+            MsgBox("Ошибка при очистке договоров с пустым Id_LP: " + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
             Return False
         End Try
     End Function
@@ -1191,7 +1191,7 @@ Module m_Functions
                 End If
             Next
         Catch ex As Exception
-            MsgBox("Ошибка Импорт: " + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
+            MsgBox("Ошибка Импорт: " + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
         Finally
             If strResult <> "" Then
                 MsgBox(strResult, MsgBoxStyle.Exclamation, "Импорт")
@@ -1306,10 +1306,10 @@ Module m_Functions
             ' as GZip, not as a ZIP archive.
             Compress(strFolder + strFileName + ".dat")
             File.Delete(strFolder + strFileName + ".dat")
-            MsgBox("Создан транспортный файл " + Chr(13) + Chr(10) + strFileName + ".dat.zip" + Chr(13) + Chr(10) + " и помещен в папку АрхивыДляПересылки", MsgBoxStyle.Information, "Выполнено")
+            MsgBox("Создан транспортный файл " + vbCrLf + strFileName + ".dat.zip" + vbCrLf + " и помещен в папку АрхивыДляПересылки", MsgBoxStyle.Information, "Выполнено")
         Catch ex As Exception
 
-            MsgBox("Ошибка при создании транспортного файла!" + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
+            MsgBox("Ошибка при создании транспортного файла!" + vbCrLf + ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
         Finally
 
             Cursor.Current = Cursors.Default
@@ -1505,8 +1505,7 @@ Module m_Functions
 
     ''' <summary>
     ''' Merges the auctions checked in the grid into one joint auction with forestry code '00'. The
-    ''' joint auction carries the date and number of the first checked row. Grid columns are read by
-    ''' position: 2 is the forestry code, 4 the auction date, 5 the auction number. Returns warnings
+    ''' joint auction carries the date and number of the first checked row. Returns warnings
     ''' about clashing lot numbers, "" when there are none, or an exception message. Nothing runs in
     ''' a transaction, so a failure part-way keeps the auctions already merged.
     ''' </summary>
@@ -1531,8 +1530,8 @@ Module m_Functions
                 If lst.Count > 0 Then
                     rowMax = lst.Item(0)
                     strSetAuk = "00"
-                    dtAuk = dtview.Rows(rowMax).Cells(4).Value
-                    strMaxAuk = dtview.Rows(rowMax).Cells(5).Value.ToString
+                    dtAuk = dtview.Rows(rowMax).Cells("Аукцион_Дата").Value
+                    strMaxAuk = dtview.Rows(rowMax).Cells("Аукцион_Номер").Value.ToString
 
                     Using cnBD_ As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
                         cnBD_.Open()
@@ -1558,7 +1557,7 @@ Module m_Functions
                         End If
 
                         For Each tm In lst
-                            aukLes = dtview.Rows(tm).Cells(2).Value.ToString
+                            aukLes = dtview.Rows(tm).Cells("КодЛесничества").Value.ToString
                             ' Looks for lot numbers that sit both in the joint auction and in this
                             ' forestry's auction. The seven parameters are positional and follow
                             ' the ? order: year, subject and number for the joint side, then year,
@@ -1567,7 +1566,7 @@ Module m_Functions
                                     "AND КодСубъектаРФ=? AND КодЛесничестваАук='00' AND Аукцион_Дата={0} AND Аукцион_Номер=?)  AS Tbl_Mn " +
                                     "INNER JOIN (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? " +
                                     "AND КодЛесничестваАук=? AND Аукцион_Дата={1} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);",
-                                dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells(4).Value.ToString))
+                                dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells("Аукцион_Дата").Value.ToString))
                             cmd.Parameters.Clear()
                             cmd.Parameters.AddWithValue("@Год", If(codeYear, ""))
                             cmd.Parameters.AddWithValue("@КодСубъектаРФ", If(codeSub, ""))
@@ -1575,7 +1574,7 @@ Module m_Functions
                             cmd.Parameters.AddWithValue("@Год2", If(codeYear, ""))
                             cmd.Parameters.AddWithValue("@КодСубъектаРФ2", If(codeSub, ""))
                             cmd.Parameters.AddWithValue("@КодЛесничестваАук", aukLes)
-                            cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells(5).Value.ToString)
+                            cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells("Аукцион_Номер").Value.ToString)
                             ' ExecuteScalar returns Nothing for an empty result, which compares
                             ' equal to 0 under late binding. So 0 here means no clash.
                             If cmd.ExecuteScalar = 0 Then ' проверка на то есть ли объединяемые лоты в большом аукционе чтобы не пересекаться
@@ -1583,12 +1582,12 @@ Module m_Functions
                                             "КодЛесничестваАук=? AND Аукцион_Дата={0})  AS LtMn INNER JOIN ( SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE " +
                                             "Аукцион_Номер=? AND КодЛесничестваАук=? AND Аукцион_Дата={1})  AS LtCh ON (LtMn.КодЛесничества = LtCh.КодЛесничества) AND " +
                                             "(LtMn.Лот_Номер = LtCh.Лот_Номер);",
-                                     dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells(4).Value.ToString))
+                                     dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells("Аукцион_Дата").Value.ToString))
                                 cmd.Parameters.Clear()
                                 cmd.Parameters.AddWithValue("@Аукцион_Номер", strMaxAuk)
                                 cmd.Parameters.AddWithValue("@КодЛесничестваАук", strSetAuk)
-                                cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells(5).Value.ToString)
-                                cmd.Parameters.AddWithValue("@КодЛесничестваАук2", dtview.Rows(tm).Cells(2).Value.ToString)
+                                cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells("Аукцион_Номер").Value.ToString)
+                                cmd.Parameters.AddWithValue("@КодЛесничестваАук2", dtview.Rows(tm).Cells("КодЛесничества").Value.ToString)
                                 If cmd.ExecuteScalar = 0 Then 'объединяемые лоты
                                     ' The forestry's lots are moved by rewriting КодЛесничестваАук
                                     ' to '00'. They keep their own КодЛесничества, so the forestry
@@ -1596,31 +1595,31 @@ Module m_Functions
                                     ' date and number, as the delete below does; the new values are
                                     ' the joint auction's dtAuk and strMaxAuk.
                                     cmd.CommandText = String.Format("UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={0}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={1} AND Аукцион_Номер=?",
-                                    dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells(4).Value.ToString))
+                                    dateConvert(dtAuk), dateConvert(dtview.Rows(tm).Cells("Аукцион_Дата").Value.ToString))
                                     cmd.Parameters.Clear()
                                     cmd.Parameters.AddWithValue("@Аукцион_Номер", strMaxAuk)
-                                    cmd.Parameters.AddWithValue("@КодЛесничестваАук", dtview.Rows(tm).Cells(2).Value.ToString)
-                                    cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells(5).Value.ToString)
+                                    cmd.Parameters.AddWithValue("@КодЛесничестваАук", dtview.Rows(tm).Cells("КодЛесничества").Value.ToString)
+                                    cmd.Parameters.AddWithValue("@Аукцион_Номер2", dtview.Rows(tm).Cells("Аукцион_Номер").Value.ToString)
                                     cmd.ExecuteNonQuery()
                                     ' удаление аукциона
                                     cmd.CommandText = String.Format("DELETE FROM Аукционы WHERE КодЛесничества=? AND Аукцион_Дата={0} AND Аукцион_Номер=?",
-                                                                    dateConvert(dtview.Rows(tm).Cells(4).Value.ToString))
+                                                                    dateConvert(dtview.Rows(tm).Cells("Аукцион_Дата").Value.ToString))
                                     cmd.Parameters.Clear()
-                                    cmd.Parameters.AddWithValue("@КодЛесничества", dtview.Rows(tm).Cells(2).Value.ToString)
-                                    cmd.Parameters.AddWithValue("@Аукцион_Номер", dtview.Rows(tm).Cells(5).Value.ToString)
+                                    cmd.Parameters.AddWithValue("@КодЛесничества", dtview.Rows(tm).Cells("КодЛесничества").Value.ToString)
+                                    cmd.Parameters.AddWithValue("@Аукцион_Номер", dtview.Rows(tm).Cells("Аукцион_Номер").Value.ToString)
                                     cmd.ExecuteNonQuery()
                                 Else
                                     ' The clash warning is added only once, however many auctions
                                     ' clash.
                                     If Not strLotHaveAuk.Contains("В объединяемых аукционах есть лоты с одинаковыми номерами") Then
-                                        strLotHaveAuk += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(tm).Cells(5).Value.ToString,
-                                                                    Left(dtview.Rows(tm).Cells(4).Value.ToString, 10)) + vbNewLine
+                                        strLotHaveAuk += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(tm).Cells("Аукцион_Номер").Value.ToString,
+                                                                    Left(dtview.Rows(tm).Cells("Аукцион_Дата").Value.ToString, 10)) + vbNewLine
                                     End If
                                 End If
                             Else
                                 If Not strLotHaveAuk.Contains("В объединяемых аукционах есть лоты с одинаковыми номерами") Then
-                                    strLotHaveAuk += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(tm).Cells(5).Value.ToString,
-                                                               Left(dtview.Rows(tm).Cells(4).Value.ToString, 10)) + vbNewLine
+                                    strLotHaveAuk += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(tm).Cells("Аукцион_Номер").Value.ToString,
+                                                               Left(dtview.Rows(tm).Cells("Аукцион_Дата").Value.ToString, 10)) + vbNewLine
                                 End If
                             End If
                         Next
@@ -1628,9 +1627,9 @@ Module m_Functions
                         Dim Str1 As String = ""
 
                         cmd.CommandText = String.Format("SELECT Лот_Номер FROM Лоты WHERE Аукцион_Дата={0} AND Аукцион_Номер=? AND КодЛесничестваАук=?",
-                                        dateConvert(dtview.Rows(rowMax).Cells(4).Value.ToString))
+                                        dateConvert(dtview.Rows(rowMax).Cells("Аукцион_Дата").Value.ToString))
                         cmd.Parameters.Clear()
-                        cmd.Parameters.AddWithValue("@Аукцион_Номер", dtview.Rows(rowMax).Cells(5).Value.ToString)
+                        cmd.Parameters.AddWithValue("@Аукцион_Номер", dtview.Rows(rowMax).Cells("Аукцион_Номер").Value.ToString)
                         cmd.Parameters.AddWithValue("@КодЛесничестваАук", "00")
                         Dim dr As OleDbDataReader = cmd.ExecuteReader
                         dt.Load(dr)
