@@ -68,7 +68,7 @@ Public Class frmВводАукцион
 
         Try
             'Сначала проверим коды на соответствие требованиям
-            If txtbox_Auk.Text.ToString = "" Then Return "Не введен номер!"
+            If txtbox_Auk.Text = "" Then Return "Не введен номер!"
             ' Text set in code or pasted skips the key filter, so a leading slash is checked again
             ' here.
             If txtbox_Auk.Text(0) = "/"c Then Return "Номер не может начинаться с косой черты!"
@@ -94,21 +94,21 @@ Public Class frmВводАукцион
                     ' OleDb binds by position, so the values follow the order of ? in stFind:
                     ' year, region, district, number. The date is inserted into the text through
                     ' {0}, not as a parameter.
-                    m_AddParams(cmd, Параметры.codeYear, Параметры.codeSub, aukLes, txtbox_Auk.Text.ToString)
+                    m_AddParams(cmd, Параметры.codeYear, Параметры.codeSub, aukLes, txtbox_Auk.Text)
                     Dim i As Integer = cmd.ExecuteScalar
 
                     If i > 0 Then Return "Такая запись уже существует!"
 
                     If mode = "new" Then 'Если функция вызвана в режиме ввода
                         cmd.CommandText = String.Format(stAdd, convertDate(datepicker_Auk.Value.ToString))
-                        m_AddParams(cmd, Параметры.codeYear, Параметры.codeSub, aukLes, txtbox_Auk.Text.ToString)
+                        m_AddParams(cmd, Параметры.codeYear, Параметры.codeSub, aukLes, txtbox_Auk.Text)
                     ElseIf mode = "edit" Then 'Если функция вызвана в режиме редактирования
                         ' stUpd puts the new date ({1}) in SET and the old date ({0}) in the WHERE
                         ' taken from stFind.
                         cmd.CommandText = String.Format(stUpd, convertDate(aukDate), convertDate(datepicker_Auk.Value.ToString))
                         ' The new number comes first because its ? in SET precedes the WHERE ones;
                         ' the old number aukNum comes last.
-                        m_AddParams(cmd, txtbox_Auk.Text.ToString, Параметры.codeYear, Параметры.codeSub, aukLes, aukNum)
+                        m_AddParams(cmd, txtbox_Auk.Text, Параметры.codeYear, Параметры.codeSub, aukLes, aukNum)
                     Else
                         Return "Ошибка!"
                     End If
@@ -118,11 +118,11 @@ Public Class frmВводАукцион
 
                     'Если всё нормально, обновим таблицу в форме-родителе
                     parent_.m_ДаннВТаблицу()
-                    parent_.m_найтиИндекс(txtbox_Auk.Text.ToString, datepicker_Auk.Value.ToShortDateString & " 0:00:00", aukLes)
+                    parent_.m_найтиИндекс(txtbox_Auk.Text, datepicker_Auk.Value.ToShortDateString & " 0:00:00", aukLes)
 
                 Catch ex As Exception
                     tr.Rollback()
-                    Return "Ошибка при обновлении данных: " & vbNewLine & ex.Message.ToString
+                    Return "Ошибка при обновлении данных: " & vbNewLine & ex.Message
                 Finally
                 End Try
             End Using
@@ -130,7 +130,7 @@ Public Class frmВводАукцион
             Return "" 'Если функция отработала до конца
 
         Catch ex As Exception
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
 

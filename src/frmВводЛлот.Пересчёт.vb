@@ -206,7 +206,7 @@ Partial Public Class frmВводЛлот
 
             m_setValue(e.RowIndex, e.ColumnIndex)
 
-            Dim vidIsp As String = CType(dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString, String)
+            Dim vidIsp As String = dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString
             If {"14", "33"}.Contains(Mid(vidIsp, 1, 2)) And _
                Not {"14000000", "33000000"}.Contains(vidIsp) Then
 
@@ -220,7 +220,7 @@ Partial Public Class frmВводЛлот
 
             ' This is the paired column on the other side, so "Цена_начальная_лот" becomes
             ' "Цена_начальная_ед".
-            Dim fromColName As String = dtGrid.Columns(e.ColumnIndex).Name.ToString.Replace(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("лот"), "лот", "ед"), IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("лот"), "ед", "лот"))
+            Dim fromColName As String = dtGrid.Columns(e.ColumnIndex).Name.Replace(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("лот"), "лот", "ед"), IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("лот"), "ед", "лот"))
 
             ' Only entered-side edits are converted. The write to the paired column raises
             ' CellValueChanged, but that call stops here, so values never bounce back and forth.
@@ -278,9 +278,9 @@ Partial Public Class frmВводЛлот
                 ' Only per-lot edits update the header. The per-unit box is that sum divided by
                 ' txtbox_Sqrl when it is positive, so 90000 / 3 gives 30000.00.
                 If dtGrid.Columns(e.ColumnIndex).Name.Contains("лот") Then
-                  Price21_ = (m) : txtbox_Price21.Text = CStr(Math.Round(Price21_, 2))
+                  Price21_ = m : txtbox_Price21.Text = CStr(Math.Round(Price21_, 2))
 
-                  If Decimal.TryParse(txtbox_Sqrl.Text.ToString, p) Then
+                  If Decimal.TryParse(txtbox_Sqrl.Text, p) Then
                     If p > 0 Then
                       txtbox_Price11.Text = CStr(Math.Round(Price21_ / p, 2))
                     End If
@@ -291,9 +291,9 @@ Partial Public Class frmВводЛлот
               ElseIf dtGrid.Columns(e.ColumnIndex).Name.Contains("Цена_начальная") Then
 
                 If dtGrid.Columns(e.ColumnIndex).Name.Contains("лот") Then
-                  Price22_ = (m) : txtbox_Price22.Text = CStr(Math.Round(Price22_, 2))
+                  Price22_ = m : txtbox_Price22.Text = CStr(Math.Round(Price22_, 2))
 
-                  If Decimal.TryParse(txtbox_Sqrl.Text.ToString, p) Then
+                  If Decimal.TryParse(txtbox_Sqrl.Text, p) Then
                     If p > 0 Then
                       txtbox_Price12.Text = CStr(Math.Round(Price22_ / p, 2))
                     End If
@@ -303,9 +303,9 @@ Partial Public Class frmВводЛлот
 
               ElseIf dtGrid.Columns(e.ColumnIndex).Name.Contains("Цена_аукциона") Then
                 If dtGrid.Columns(e.ColumnIndex).Name.Contains("лот") Then
-                  Price23_ = (m) : txtbox_Price23.Text = CStr(Math.Round(Price23_, 2))
+                  Price23_ = m : txtbox_Price23.Text = CStr(Math.Round(Price23_, 2))
 
-                  If Decimal.TryParse(txtbox_Sqrl.Text.ToString, p) Then
+                  If Decimal.TryParse(txtbox_Sqrl.Text, p) Then
                     If p > 0 Then
                       txtbox_Price13.Text = CStr(Math.Round(Price23_ / p, 2))
                     End If

@@ -17,19 +17,19 @@ Partial Public Class frmВводЛлот
             If IsNothing(cmbox_Лесничество.SelectedItem) Then
                 Return "Не выбрано лесничество!"
             End If
-            If txtbox_NumLot.Text.ToString = "" Then
+            If txtbox_NumLot.Text = "" Then
                 Return "Не введен номер лота!"
             End If
-            If txtbox_NumLot.Text.ToString = "0" Then
+            If txtbox_NumLot.Text = "0" Then
                 Return "Номер лота не может быть 0!"
             End If
-            If txtbox_Z.Text.ToString = "" Then
+            If txtbox_Z.Text = "" Then
                 Return "Количество заявителей не может быть пустым!"
             End If
-            If Val(txtbox_Z.Text.ToString) > 100 Then
+            If Val(txtbox_Z.Text) > 100 Then
                 Return "Количество заявителей не может быть больше 100!"
             End If
-            If cmbox_WinnerMode.SelectedItem(0).ToString <> "01" And (cmbox_Org.Text = " " Or cmbox_Org.Text = "" Or cmbox_Org.Text.ToString.Contains("Без ") Or cmbox_Org.Text.ToString.Contains("б/п")) Then
+            If cmbox_WinnerMode.SelectedItem(0).ToString <> "01" And (cmbox_Org.Text = " " Or cmbox_Org.Text = "" Or cmbox_Org.Text.Contains("Без ") Or cmbox_Org.Text.Contains("б/п")) Then
                 Return "Не указан победитель аукциона!"
             End If
             If IsNothing(cmbox_Ed.SelectedItem) Then
@@ -39,16 +39,16 @@ Partial Public Class frmВводЛлот
                 Return "Не введена общая площадь по лоту!"
             End If
 
-            If txtbox_Z.Text.ToString = "1" And cmbox_WinnerMode.SelectedValue.ToString <> "04" AndAlso txtbox_Z.Text.ToString = "1" And cmbox_WinnerMode.SelectedValue.ToString <> "05" AndAlso txtbox_Z.Text.ToString = "1" And cmbox_WinnerMode.SelectedValue.ToString <> "01" Then
+            If txtbox_Z.Text = "1" And cmbox_WinnerMode.SelectedValue.ToString <> "04" AndAlso txtbox_Z.Text = "1" And cmbox_WinnerMode.SelectedValue.ToString <> "05" AndAlso txtbox_Z.Text = "1" And cmbox_WinnerMode.SelectedValue.ToString <> "01" Then
                 Return "Заявитель один, а особенность не 'заключён с единственным участником'!"
             End If
-            If txtbox_Z.Text.ToString <> "1" And cmbox_WinnerMode.SelectedValue.ToString = "04" Then
+            If txtbox_Z.Text <> "1" And cmbox_WinnerMode.SelectedValue.ToString = "04" Then
                 Return "Заявитель не один, а особенность 'заключён с единственным участником'!"
             End If
-            If txtbox_Z.Text.ToString = "1" And Val(txtbox_Price22.Text) < Val(txtbox_Price23.Text) Then
+            If txtbox_Z.Text = "1" And Val(txtbox_Price22.Text) < Val(txtbox_Price23.Text) Then
                 Return "Заявители один, а Итоговая цена больше Начальной!"
             End If
-            If txtbox_Z.Text.ToString = "0" And cmbox_WinnerMode.SelectedValue.ToString <> "01" Then
+            If txtbox_Z.Text = "0" And cmbox_WinnerMode.SelectedValue.ToString <> "01" Then
                 Return "Количество заявителей 0, а особенность не 'не заключён'!"
             End If
             If mode_ = "edit" Then
@@ -57,15 +57,15 @@ Partial Public Class frmВводЛлот
                 End If
             End If
 
-            If txtbox_Price11.Text.ToString <> "0" Or txtbox_Price11.Text.ToString <> "" Then Decimal.TryParse(txtbox_Price11.Text.ToString, Price11_)
-            If txtbox_Price12.Text.ToString <> "0" Or txtbox_Price12.Text.ToString <> "" Then Decimal.TryParse(txtbox_Price12.Text.ToString, Price12_)
-            If txtbox_Price13.Text.ToString <> "0" Or txtbox_Price13.Text.ToString <> "" Then Decimal.TryParse(txtbox_Price13.Text.ToString, Price13_)
+            If txtbox_Price11.Text <> "0" Or txtbox_Price11.Text <> "" Then Decimal.TryParse(txtbox_Price11.Text, Price11_)
+            If txtbox_Price12.Text <> "0" Or txtbox_Price12.Text <> "" Then Decimal.TryParse(txtbox_Price12.Text, Price12_)
+            If txtbox_Price13.Text <> "0" Or txtbox_Price13.Text <> "" Then Decimal.TryParse(txtbox_Price13.Text, Price13_)
 
-            If txtbox_Price21.Text.ToString <> "0" Or txtbox_Price21.Text.ToString <> "" Then Decimal.TryParse(txtbox_Price21.Text.ToString, Price21_)
-            If txtbox_Price22.Text.ToString <> "0" Or txtbox_Price22.Text.ToString <> "" Then Decimal.TryParse(txtbox_Price22.Text.ToString, Price22_)
-            If txtbox_Price23.Text.ToString <> "0" Or txtbox_Price23.Text.ToString <> "" Then Decimal.TryParse(txtbox_Price23.Text.ToString, Price23_)
+            If txtbox_Price21.Text <> "0" Or txtbox_Price21.Text <> "" Then Decimal.TryParse(txtbox_Price21.Text, Price21_)
+            If txtbox_Price22.Text <> "0" Or txtbox_Price22.Text <> "" Then Decimal.TryParse(txtbox_Price22.Text, Price22_)
+            If txtbox_Price23.Text <> "0" Or txtbox_Price23.Text <> "" Then Decimal.TryParse(txtbox_Price23.Text, Price23_)
 
-            Sqrl_ = IIf(txtbox_Sqrl.Text.ToString <> "", txtbox_Sqrl.Text, 0)
+            Sqrl_ = IIf(txtbox_Sqrl.Text <> "", txtbox_Sqrl.Text, 0)
 
             Using dbconn As New OleDbConnection(String.Format(strConnBD, strBD))
                 dbconn.Open()
@@ -82,19 +82,19 @@ Partial Public Class frmВводЛлот
                     cmd.Parameters.Clear()
                     If check1 > 0 And mode_ = "new" Then Return "Такой лот уже существует!"
                     If mode_ = "new" Then
-                        lotOrg = cmbox_Org.Text.ToString
+                        lotOrg = cmbox_Org.Text
                         lotNum = txtbox_NumLot.Text
                         cdlotOs = cmbox_WinnerMode.SelectedItem(0).ToString
                         cmd.CommandText = String.Format(SQLInsert, codeYear, codeSub, cmbox_Лесничество.SelectedItem(1).ToString, m_Functions.convertDate(aukDate), aukNum, aukLes, Sqrl_, Price11_, Price12_, Price13_, Price21_, Price22_, Price23_, cmbox_Ed.SelectedItem.ToString, cmbox_WinnerMode.SelectedItem(0).ToString, Chbx_replay.Checked)
                         cmd.Parameters.AddWithValue("@lotNum", lotNum)
                         cmd.Parameters.AddWithValue("@org", lotOrg)
-                        cmd.Parameters.AddWithValue("@z", txtbox_Z.Text.ToString)
+                        cmd.Parameters.AddWithValue("@z", txtbox_Z.Text)
                     ElseIf mode_ = "edit" Then
                         If check1 > 0 And lotNum <> txtbox_NumLot.Text Then Return "Такой лот уже существует!"
                         cmd.CommandText = String.Format(SQLUpdate, codeYear, codeSub, cdLes_, m_Functions.convertDate(aukDate), aukNum, aukLes, cmbox_Лесничество.SelectedItem(1).ToString, Sqrl_, Price11_, Price12_, Price13_, Price21_, Price22_, Price23_, cmbox_Ed.SelectedItem.ToString, cmbox_WinnerMode.SelectedItem(0).ToString, Chbx_replay.Checked)
                         cmd.Parameters.AddWithValue("@newLotNum", txtbox_NumLot.Text)
-                        cmd.Parameters.AddWithValue("@org", cmbox_Org.Text.ToString)
-                        cmd.Parameters.AddWithValue("@z", txtbox_Z.Text.ToString)
+                        cmd.Parameters.AddWithValue("@org", cmbox_Org.Text)
+                        cmd.Parameters.AddWithValue("@z", txtbox_Z.Text)
                         cmd.Parameters.AddWithValue("@lotNum", lotNum)
                     Else
                         Return "Ошибка!"
@@ -227,17 +227,17 @@ Partial Public Class frmВводЛлот
                     dbtrans.Commit()
 
                     parent_.m_ВзятьДанные()
-                    parent_.m_НайтиИндекс(cmbox_Лесничество.SelectedItem(1).ToString, aukNum, aukDate, aukLes, txtbox_NumLot.Text.ToString, cmbox_Org.Text.ToString)
+                    parent_.m_НайтиИндекс(cmbox_Лесничество.SelectedItem(1).ToString, aukNum, aukDate, aukLes, txtbox_NumLot.Text, cmbox_Org.Text)
                 Catch ex As Exception
                     dbtrans.Rollback()
-                    Return vbCrLf & vbCrLf & ex.Message.ToString
+                    Return vbCrLf & vbCrLf & ex.Message
                 Finally
 
                 End Try
             End Using
             Return ""
         Catch ex As Exception
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
 

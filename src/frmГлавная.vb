@@ -29,9 +29,9 @@ Public Class frmГлавная
             Параметры.tmp_Год = m_Год()
             Call m_ВзятьКоэффициенты()
         Catch ex As MyException
-            MsgBox("Ошибка: " & ex.Message.ToString)
+            MsgBox("Ошибка: " & ex.Message)
         Catch ex As Exception
-            MsgBox("Ошибка: " & ex.Message.ToString)
+            MsgBox("Ошибка: " & ex.Message)
         End Try
     End Sub
     Private Sub btn_SaveSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_SaveSettings.Click
@@ -65,7 +65,7 @@ Public Class frmГлавная
     Private Sub btn_Договоры_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Договоры.Click
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         'Сохраняем наименование лесничества
-        Параметры.nameSub = cmbox_Субъект.Text.ToString : Параметры.nameLes = cmbox_Лесничество.Text.ToString
+        Параметры.nameSub = cmbox_Субъект.Text : Параметры.nameLes = cmbox_Лесничество.Text
         m_ПочиститьОбновить("")
         Dim frmАукционы_ As New frmАукционы
         GlobalVariables.frmAuk_ = frmАукционы_
@@ -148,14 +148,14 @@ Public Class frmГлавная
         ' The folder opens before the transport file is written.
         Process.Start(Application.StartupPath & "\АрхивыДляПересылки")
         If m_ПроверкаНаДанные() Then
-            Call СоздатьПересФайл(cmbox_Субъект.Text.ToString, cmbox_Лесничество.Text.ToString, cmbox_ПериодR.Text.ToString)
+            Call СоздатьПересФайл(cmbox_Субъект.Text, cmbox_Лесничество.Text, cmbox_ПериодR.Text)
             ' After a successful export, any earlier empty-data note is removed.
             If IO.File.Exists(Параметры.fileEmptyData) Then IO.File.Delete(Параметры.fileEmptyData)
         Else
             ' SelectedItem(1) needs the selected subject to be a row with at least two fields.
             ' With codePeriod "1" the text reads "за 1е полугодие Y года", otherwise "за Y год".
             Dim msg As String = String.Format(Параметры.txtMsgEmptyData, cmbox_Субъект.SelectedItem(1).ToString,
-             "за " + IIf(Параметры.codePeriod = "1", "1е полугодие ", "") + Параметры.codeYear.ToString + IIf(Параметры.codePeriod = "1", " года", " год"))
+             "за " + IIf(Параметры.codePeriod = "1", "1е полугодие ", "") + Параметры.codeYear + IIf(Параметры.codePeriod = "1", " года", " год"))
             WriterTXT(Параметры.fileEmptyData, msg, False)
             Process.Start(Параметры.fileEmptyData)
         End If

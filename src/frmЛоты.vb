@@ -215,8 +215,6 @@ Public Class frmЛоты
         If dtGrid.Rows.Count > 0 Then
             If dtGrid.SelectedRows.Count > 0 Then
                 Dim frmEditLot As New frmВводЛлот
-                Dim rdx As Integer = 0
-                rdx = e.RowIndex
                 With frmEditLot
                     .mode_ = "edit"
                     .cdLes_ = dtGrid.Rows(e.RowIndex).Cells("КодЛесничества").Value.ToString
@@ -224,19 +222,19 @@ Public Class frmЛоты
                     .aukDate = Me.aukDate
                     .aukNum = Me.aukNum
                     .aukLes = Me.aukLes
-                    .lotNum = dtGrid.Rows(rdx).Cells("Лот_Номер").Value.ToString
-                    .lotOrg = dtGrid.Rows(rdx).Cells("Договор_Организация").Value.ToString
-                    .Sqrl_ = dtGrid.Rows(rdx).Cells("Площадь_га").Value
-                    .Price11_ = dtGrid.Rows(rdx).Cells("Цена_нач_ставка_лот").Value
-                    .Price12_ = dtGrid.Rows(rdx).Cells("Цена_начальная_лот").Value
-                    .Price13_ = dtGrid.Rows(rdx).Cells("Цена_аукциона_лот").Value
-                    .Ed_ = dtGrid.Rows(rdx).Cells("ЕдЦены").Value
-                    .Price11_ = dtGrid.Rows(rdx).Cells("Цена_нач_ставка_ед").Value
-                    .Price12_ = dtGrid.Rows(rdx).Cells("Цена_начальная_ед").Value
-                    .Price13_ = dtGrid.Rows(rdx).Cells("Цена_аукциона_ед").Value
-                    .Price21_ = dtGrid.Rows(rdx).Cells("Цена_нач_ставка_лот").Value
-                    .Price22_ = dtGrid.Rows(rdx).Cells("Цена_начальная_лот").Value
-                    .Price23_ = dtGrid.Rows(rdx).Cells("Цена_аукциона_лот").Value
+                    .lotNum = dtGrid.Rows(e.RowIndex).Cells("Лот_Номер").Value.ToString
+                    .lotOrg = dtGrid.Rows(e.RowIndex).Cells("Договор_Организация").Value.ToString
+                    .Sqrl_ = dtGrid.Rows(e.RowIndex).Cells("Площадь_га").Value
+                    .Price11_ = dtGrid.Rows(e.RowIndex).Cells("Цена_нач_ставка_лот").Value
+                    .Price12_ = dtGrid.Rows(e.RowIndex).Cells("Цена_начальная_лот").Value
+                    .Price13_ = dtGrid.Rows(e.RowIndex).Cells("Цена_аукциона_лот").Value
+                    .Ed_ = dtGrid.Rows(e.RowIndex).Cells("ЕдЦены").Value
+                    .Price11_ = dtGrid.Rows(e.RowIndex).Cells("Цена_нач_ставка_ед").Value
+                    .Price12_ = dtGrid.Rows(e.RowIndex).Cells("Цена_начальная_ед").Value
+                    .Price13_ = dtGrid.Rows(e.RowIndex).Cells("Цена_аукциона_ед").Value
+                    .Price21_ = dtGrid.Rows(e.RowIndex).Cells("Цена_нач_ставка_лот").Value
+                    .Price22_ = dtGrid.Rows(e.RowIndex).Cells("Цена_начальная_лот").Value
+                    .Price23_ = dtGrid.Rows(e.RowIndex).Cells("Цена_аукциона_лот").Value
                     .cdlotOs = dtGrid.Rows(e.RowIndex).Cells("КодОсобенностей").Value
                     .parent_ = Me
                     .ShowDialog()

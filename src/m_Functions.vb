@@ -623,7 +623,7 @@ Module m_Functions
                                     ' An empty date cell is written as a literal NULL, since an
                                     ' empty string cannot go into a date column. Such columns are
                                     ' recognised by "Дата" in the header.
-                                    If Dt.Columns(jj).ColumnName.ToString.Contains("Дата") And r(jj).ToString = "" Then
+                                    If Dt.Columns(jj).ColumnName.Contains("Дата") And r(jj).ToString = "" Then
                                         result += ", NULL"
                                     Else
                                         result += ", ?"
@@ -1039,7 +1039,7 @@ Module m_Functions
             WriterTXT(fileProtocol, "", False)
             Dim lstFiles As List(Of String) = Directory.EnumerateFiles(Application.StartupPath + "\Загрузка") _
                                                .Select(Function(file) file) _
-                                                .Where(Function(file) file.ToString.EndsWith(".mdb") Or file.ToString.EndsWith(".dat")).ToList
+                                                .Where(Function(file) file.EndsWith(".mdb") Or file.EndsWith(".dat")).ToList
             ' Exit Sub still runs the Finally block, which shows strResult instead of the summary.
             If lstFiles.Count = 0 Then
                 strResult = "В папке Загрузка нет данных для импорта."
@@ -1289,7 +1289,7 @@ Module m_Functions
         Try
             Cursor.Current = Cursors.WaitCursor
             ' "(Все)" as the forestry leaves the forestry out of the name.
-            Dim strFileName As String = "БД_13_ОИП_1_" + Параметры.Version + "_" + nameSub & IIf(nameLes <> "(Все)", "_" + nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text.ToString() & "_" & frmГлавная.cmbox_ПериодR.Text.ToString()
+            Dim strFileName As String = "БД_13_ОИП_1_" + Параметры.Version + "_" + nameSub & IIf(nameLes <> "(Все)", "_" + nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text & "_" & frmГлавная.cmbox_ПериодR.Text
             Dim strFolder As String = Application.StartupPath + "\АрхивыДляПересылки\"
             ' Double quotes are removed because Windows file names cannot contain them.
             strFileName = strFileName.Replace("""", "")
@@ -1676,7 +1676,7 @@ Module m_Functions
 
                 Else
                     If strCheck <> "" Then
-                        lstCheck.Add(strCheck.ToString + "-" + lst(i).ToString)
+                        lstCheck.Add(strCheck + "-" + lst(i).ToString)
                         strCheck = ""
                     Else
                         lstCheck.Add(lst(i))
