@@ -1,4 +1,4 @@
-''' <summary>Jobs 5–8: the auctions list, adding and editing an auction, deleting and merging auctions.</summary>
+''' <summary>The auctions list, adding and editing an auction, deleting and merging auctions.</summary>
 Public Class AuctionTests
     Public Sub New()
         Fresh()

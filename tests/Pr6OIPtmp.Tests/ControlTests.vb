@@ -1,4 +1,4 @@
-''' <summary>Job 12 (the input checks and their report) and job 20 (the feature replacement).</summary>
+''' <summary>The input checks and their report, and the feature replacement.</summary>
 Public Class ControlTests
     Public Sub New()
         Fresh()

@@ -1,6 +1,6 @@
 Imports NPOI.HSSF.UserModel
 
-''' <summary>Job 18 (the dictionary update from an .xls workbook) and job 21 (the maintenance calls).</summary>
+''' <summary>The dictionary update from an .xls workbook, and the maintenance calls.</summary>
 Public Class DictionaryTests
     Private Shared ReadOnly Book As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Словари.xls")
 

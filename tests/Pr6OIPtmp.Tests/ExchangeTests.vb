@@ -1,6 +1,6 @@
 Imports System.IO.Compression
 
-''' <summary>Jobs 14–17: export, import, the folder buttons and closing.</summary>
+''' <summary>Export, import, the folder buttons and closing.</summary>
 Public Class ExchangeTests
     Private Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
     Private Shared ReadOnly Archives As String = Path.Combine(Here, "АрхивыДляПересылки")

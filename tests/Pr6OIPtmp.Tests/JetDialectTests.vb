@@ -1,6 +1,6 @@
 ''' <summary>
-''' Jet's meaning of the SQL the program sends, as the OLE DB stand-in gives it (jobs 1–4 rest on
-''' these rules; the later jobs add theirs).
+''' Jet's meaning of the SQL the program sends, as the OLE DB stand-in gives it (the settings rest on
+''' these rules; the auctions, lots and checks add theirs).
 ''' </summary>
 Public Class JetDialectTests
     Public Sub New()
@@ -47,7 +47,7 @@ Public Class JetDialectTests
         End Try
     End Sub
 
-    ' Jobs 5–8 (the cleanup and recount behind the auctions)
+    ' The cleanup and recount behind the auctions
 
     Private Shared Sub Lot(les As String, lot As Integer, Optional useType As String = Nothing)
         Exec("INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, Площадь_га) VALUES ('2026','29',?,#3/5/2026#,'12',?,?,10)", les, les, lot)
@@ -98,7 +98,7 @@ Public Class JetDialectTests
         Assert.Equal(0.33D, Scalar("SELECT ROUND(1/3+0.000001,2)"))
     End Sub
 
-    ' Jobs 9–11
+    ' Lots
 
     <Fact>
     Public Sub NumbersQuotedInTheCurrentCulture_AndTrueFalse_AreStoredAsJetStoresThem()
@@ -109,7 +109,7 @@ Public Class JetDialectTests
         Assert.Equal(True, lot(2))
     End Sub
 
-    ' Job 12 and job 20
+    ' The input checks and the feature replacement
 
     <Fact>
     Public Sub Concatenation_PlusWithTextAndAmpersand_StrTrimAndDoubleQuotedLiterals()

@@ -1,4 +1,4 @@
-''' <summary>Jobs 9–11: the lots of an auction, adding, editing and deleting a lot.</summary>
+''' <summary>The lots of an auction, adding, editing and deleting a lot.</summary>
 Public Class LotTests
     Public Sub New()
         Fresh()

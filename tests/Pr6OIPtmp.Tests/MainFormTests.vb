@@ -1,4 +1,4 @@
-''' <summary>Jobs 1–4: start, subject and forestry, period, year.</summary>
+''' <summary>Start, subject and forestry, period, year.</summary>
 Public Class MainFormTests
     Public Sub New()
         Fresh()

@@ -1,7 +1,7 @@
 Imports NPOI.SS.UserModel
 Imports NPOI.XSSF.UserModel
 
-''' <summary>Job 13 (the output document of table 1) and job 19 (the 6-ОИП summary).</summary>
+''' <summary>The output document of table 1 and the 6-ОИП summary.</summary>
 Public Class ReportTests
     Private ReadOnly Folder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Выходные_документы", Now.Year & "_" & Now.Month & "_" & Now.Day)
 
