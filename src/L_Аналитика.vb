@@ -14,7 +14,7 @@ Module L_Аналитика
                 Dim strOrgName As String = ""
                 Dim strExcelFileOpen As String
                 Dim myXL As Object
-                Dim j, l1, l2, l3, l4 As Integer
+                Dim j, l1, l3, l4 As Integer
                 ' Joins each lot to the highest Цена_аукциона_ед of its auction, as the lot query below
                 ' does, so that the row count takes only the lots that are written.
                 Dim strМахЦенаЛоты As String = " INNER JOIN (SELECT Год, КодСубъектаРФ, Аукцион_Номер, КодЛесничестваАук, MAX(Цена_аукциона_ед) AS Мах_Цена_аукциона_ед FROM Лоты GROUP BY Год, КодСубъектаРФ, Аукцион_Номер, КодЛесничестваАук) AS АУ " &
@@ -47,7 +47,6 @@ Module L_Аналитика
                 ' This is the first data row of the template. Row insertion at A15 and writing
                 ' both start here.
                 l1 = 15
-                l2 = 2
                 ' The sheet name must match the template exactly. A missing sheet raises an error,
                 ' which the Catch below reports.
                 myWS = myWB.Sheets("13-ОИП_таблица 1")
@@ -326,8 +325,6 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                 Dim mySQL0 As String = ""
                 Dim cmd As OleDbCommand
                 Dim fname As String
-                Dim rowPat1 As Integer = 13
-                Dim rowPat2 As Integer = 4
                 Dim rowCur As Integer = 0
                 Dim rowNum, colCur As Integer
                 Dim strCurPath As String = IO.Directory.GetCurrentDirectory
@@ -440,8 +437,6 @@ ON(Лоты.Аукцион_Номер = АУ.Аукцион_Номер AND Ло�
                     myWB = myXL.Workbooks.Open(filename:=fileOpen)
 
                     For j As Integer = 0 To fileSheet1.Count - 1
-                        rowPat1 = 13
-                        rowPat2 = 4
                         myWS = myXL.ActiveWorkbook.Sheets(fileSheet1(j))
                         myWS.select()
                         L_Выполнение_ПБ.Show()

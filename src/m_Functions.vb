@@ -38,9 +38,8 @@ Module m_Functions
     Public Function m_взятьВходНастройки() As Boolean
         Try
             Using cnctBD As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
-                Dim strCmdText As String = query_GetSet
                 cnctBD.Open()
-                Dim cmdGetSet As New OleDbCommand(strCmdText, cnctBD)
+                Dim cmdGetSet As New OleDbCommand(query_GetSet, cnctBD)
                 Dim sdrReader As OleDbDataReader = cmdGetSet.ExecuteReader()
                 If sdrReader.HasRows() Then
                     sdrReader.Read()
