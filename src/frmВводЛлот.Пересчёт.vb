@@ -152,15 +152,15 @@ Partial Public Class frmВводЛлот
               Else
 
                 Dim edPrice As Decimal = 0
-                Dim edSquare As Decimal = 0
+                Dim edVolume As Decimal = 0
 
                 Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells(column + edIzmCaption).Value, edPrice)
-                Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, edSquare)
+                Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, edVolume)
 
 
                 ' Per-lot to per-unit: 375.00 / 2.5 = 150.00.
                 dtGrid.Rows(e.RowIndex).Cells(column + edIzmCaption_01).Value _
-                                                                  = Math.Round(edPrice / edSquare, 2)
+                                                                  = Math.Round(edPrice / edVolume, 2)
 
               End If
 
@@ -226,14 +226,14 @@ Partial Public Class frmВводЛлот
             ' CellValueChanged, but that call stops here, so values never bounce back and forth.
             If colName.Contains(edIzmCaption) Then
 
-              Dim edSquare As Decimal = 0
+              Dim edVolume As Decimal = 0
               If Not dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value Is DBNull.Value Then
-                edSquare = CType(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, Decimal)
+                edVolume = CType(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, Decimal)
 
                 ' An empty price converts as 0.
                 Dim edPrice As Decimal = CType(IIf(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value, 0, dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), Decimal)
                 dtGrid.Rows(e.RowIndex).Cells(fromColName).Value = _
-                                                     Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), edPrice * edSquare, edPrice / edSquare), _
+                                                     Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), edPrice * edVolume, edPrice / edVolume), _
                                                                 2)
 
                 If fromColName.StartsWith("Цена_нач_ставка_") Then

@@ -56,12 +56,12 @@ Partial Public Class frmВводЛлот
         If e.ColumnIndex > 7 Then
             ' The old error mark is cleared first, so a corrected value loses it.
             Me.dtGrid.Rows(e.RowIndex).ErrorText = ""
-            Dim newIntegervalue As Decimal = 0
+            Dim newValue As Decimal = 0
             If e.FormattedValue.ToString = "" Then Return
             'строка нов
             If Me.dtGrid.Rows(e.RowIndex).IsNewRow Then Return
             '  знач-е для сравнения  ' проверяем на отриц-ое
-            If Not Decimal.TryParse(e.FormattedValue.ToString(), newIntegervalue) Or newIntegervalue < 0 Then
+            If Not Decimal.TryParse(e.FormattedValue.ToString(), newValue) Or newValue < 0 Then
 
                 ' Cancelling keeps the user in the cell: "-5" or "abc" are refused, "0" is
                 ' accepted.

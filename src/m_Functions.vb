@@ -1343,8 +1343,8 @@ Module m_Functions
     ''' </summary>
     Public Function m_ЗаполнитьКонтроль(Optional msgShow As Boolean = True) As String
         ' Процедура "входного контроля"
-        Dim strIst As String = "INSERT INTO с_Контроль (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодОшибки, Комментарий) "
-        ' The first entry clears the table. Every other entry is a SELECT that gets strIst in
+        Dim strInsert As String = "INSERT INTO с_Контроль (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодОшибки, Комментарий) "
+        ' The first entry clears the table. Every other entry is a SELECT that gets strInsert in
         ' front and so becomes INSERT ... SELECT; its seven columns must follow the insert list in
         ' order, with КодЛесничестваАук filling КодЛесничества. Codes: 001 is a unit price out of
         ' bounds (41000000 by subject from КоэффРекреации, 01000000 with the harvest coefficients,
@@ -1428,7 +1428,7 @@ Module m_Functions
                 For Each itm As String In lstStrCmd
                     ' The prefix is chosen by whether the text contains "DELETE", so no check
                     ' query may contain that word.
-                    cmd.CommandText = IIf(itm.Contains("DELETE"), "", strIst) + itm
+                    cmd.CommandText = IIf(itm.Contains("DELETE"), "", strInsert) + itm
                     rowsAffected = cmd.ExecuteNonQuery()
                 Next
                 ' Reads the saved query m_ВзятьКонтроль, which must supply Аукцион_Номер,
