@@ -90,9 +90,8 @@ Partial Public Class frmВводЛлот
               Dim _value As Decimal = 0
               Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString, _value)
 
-              ' "кг" is rounded to 2 places and "пчелосемья" or "шт"
-              ' to whole numbers, so 12.3456 кг gives 12.35 and 3.6 шт gives 4. Other units keep
-              ' the 4 places set by m_setValue.
+              ' "кг" is rounded to 2 places and "пчелосемья" or "шт" to whole numbers, so 12.3456 кг
+              ' gives 12.35 and 3.6 шт gives 4. Other units keep the 4 places set by m_setValue.
               If dtGrid.Rows(e.RowIndex).Cells("ЕдИзм").Value.ToString = "кг" Then
                 ds.Tables("ВидыИспользования").Rows(_indexVI).Item(dtGrid.Columns(e.ColumnIndex).Name) = Math.Round(_value, 2)
               ElseIf {"пчелосемья", "шт"}.Contains(dtGrid.Rows(e.RowIndex).Cells("ЕдИзм").Value.ToString) Then
