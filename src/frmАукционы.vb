@@ -125,12 +125,11 @@ Public Class frmАукционы
 
                     With dtGrid
                         dtGrid.Columns.Clear()
-                        ' A new BindingSource has no filter, so the district choice in
-                        ' cmb_Лесничество is applied to it again.
-                        bsGrid = New BindingSource(ds, "Аукционы")
+                        ' The new BindingSource keeps the filter of the one it replaces, the district chosen in
+                        ' cmb_Лесничество.
+                        bsGrid = New BindingSource(ds, "Аукционы") With {.Filter = If(bsGrid Is Nothing, "", bsGrid.Filter)}
                         bdNavigator.BindingSource = bsGrid
                         .DataSource = bsGrid
-                        m_Фильтры()
                     End With
 
                 Catch ex As Exception

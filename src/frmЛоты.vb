@@ -90,11 +90,11 @@ Public Class frmЛоты
                     cnDB.Close()
                     With dtGrid
                         dtGrid.Columns.Clear()
-                        bsGrid = New BindingSource(ds, "Лоты")
+                        ' The new BindingSource keeps the filter of the one it replaces, the forestry chosen in
+                        ' cmb_Лесничество.
+                        bsGrid = New BindingSource(ds, "Лоты") With {.Filter = If(bsGrid Is Nothing, "", bsGrid.Filter)}
                         bdNavigator.BindingSource = bsGrid
                         .DataSource = bsGrid
-                        ' The new BindingSource takes the forestry chosen in cmb_Лесничество again.
-                        m_Фильтры()
                     End With
                 Catch ex As Exception
                     MsgBox("Ошибки в данных: " & ex.Message, MsgBoxStyle.Exclamation, "Ошибки в данных")

@@ -152,11 +152,13 @@ Public Class AuctionTests
         Run(Sub()
                 Dim auk As frmАукционы = OpenAuctions("00")
                 auk.cmb_Лесничество.ComboBox.SelectedValue = "02"
+                PressEnter(auk.cmb_Лесничество)
                 Assert.Equal(2, auk.dtGrid.Rows.Count)
                 MouseClickCell(auk.dtGrid, "btnDelete", 0)
                 Assert.Equal(1, auk.dtGrid.Rows.Count)
                 Assert.Equal("02", auk.dtGrid.Rows(0).Cells("КодЛесничества").Value)
             End Sub, DialogResult.Yes)
+        Assert.Equal(1, Shown.Count)
     End Sub
 
     <Fact>

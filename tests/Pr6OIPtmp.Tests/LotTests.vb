@@ -205,10 +205,12 @@ Public Class LotTests
                 ClickCell(GlobalVariables.frmAuk_.dtGrid, "btnAdd", 0)
                 Dim lots As frmЛоты = Application.OpenForms.OfType(Of frmЛоты).Single
                 lots.cmb_Лесничество.ComboBox.SelectedValue = "01"
+                PressEnter(lots.cmb_Лесничество)
                 Assert.Equal(2, lots.dtGrid.Rows.Count)
                 MouseClickCell(lots.dtGrid, "btnDelete", 0)
                 Assert.Equal({"01"}, lots.dtGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("КодЛесничества").Value))
             End Sub, DialogResult.Yes)
+        Assert.Equal(1, Shown.Count)
     End Sub
 
     <Fact>

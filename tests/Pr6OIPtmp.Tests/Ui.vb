@@ -132,8 +132,15 @@ Public Module Ui
     End Function
 End Module
 
-''' <summary>A user's clicks on grid cells, raised as the grid raises them.</summary>
+''' <summary>A user's clicks on grid cells and keys in toolbar boxes, raised as the controls raise them.</summary>
 Public Module Grid
+    ''' <summary>Enter typed in a toolbar box, through its window procedure. Under Mono this clears the box's
+    ''' SelectedIndex, keeps its text and raises no SelectedIndexChanged.</summary>
+    Public Sub PressEnter(box As ToolStripComboBox)
+        GetType(ComboBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(box.ComboBox, {Message.Create(box.ComboBox.Handle, &H102, New IntPtr(13), IntPtr.Zero)})
+    End Sub
+
     Public Sub ClickCell(grid As DataGridView, column As String, row As Integer, Optional double_ As Boolean = False)
         grid.CurrentCell = grid.Rows(row).Cells(If(grid.Columns(column).Visible, column, grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Name))
         grid.Rows(row).Selected = True
